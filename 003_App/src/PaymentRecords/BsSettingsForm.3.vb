@@ -1,0 +1,243 @@
+Namespace PaymentRecords
+    Partial Friend Class BsSettingsForm
+        Inherits Form
+
+        ''' <summary>
+        ''' Fills a new ExpenseReport from one grid row by matching each column header to an entry
+        ''' in db.Records. The entry gives the target property name and how to convert the cell. Any
+        ''' exception is swallowed, so the caller gets the properties set before the failure.
+        ''' </summary>
+        Private Function BuildRecord(ByVal rowIndex As Integer) As Expenses.ExpenseReport
+
+            Dim db As New Expenses.ExpenseReport
+
+            Try
+                ' This is the index of the last column. With no columns the loop is skipped and an
+                ' empty record is returned.
+                Dim LastNum As Integer = GetBaseCount(GetGridColumns(GetResultsGrid(Me))) - 1
+
+                Dim DateTimeS As String
+
+                Dim HTs() As Hashtable
+
+                Dim HT As Hashtable
+
+                Dim Eval As Boolean
+
+                Dim TypeMy As Type
+
+                Dim STypeStr As String
+
+                For i1 As Integer = 0 To LastNum
+                    DateTimeS = CStr(GetColumnHeaderText(GetGridColumnAt(GetGridColumns(GetResultsGrid(Me)), i1)))
+
+                    ' The entries are read from the new record's Records for every column, not
+                    ' once for the whole row.
+                    HTs = CType(ToHashtableArray(db.Records), Hashtable())
+
+                    For I As Integer = 0 To HTs.Length - 1
+                        HT = HTs(I)
+
+                        ' An entry matches on either key. Because Or does not short-circuit, both
+                        ' lookups run on every entry.
+                        Eval = GetHashtableItem(HT, Localization.ResourceStrings.GetString(3310)).ToString() = DateTimeS Or GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString() = DateTimeS
+
+                        If Eval Then
+                            TypeMy = GetType(Expenses.ExpenseReport)
+
+                            STypeStr = GetHashtableItem(HT, Localization.ResourceStrings.GetString(3326)).ToString()
+
+                            ' The property name always comes from key 3318, even when the match
+                            ' was on key 3310. The cell is found by the header text.
+                            If STypeStr = Localization.ResourceStrings.GetString(3334) Then
+                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, ToInt(GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS))), Nothing)
+
+                            ElseIf STypeStr = Localization.ResourceStrings.GetString(3342) Then
+                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, ToDecimalValue(GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS))), Nothing)
+
+                            ElseIf STypeStr = Localization.ResourceStrings.GetString(3350) Then
+                                ' Date cells are parsed, formatted and turned back into text
+                                ' before they are assigned.
+                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, ToDateTimeText(FormatText(ToDateValue2(GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS))), Localization.ResourceStrings.GetString(1838))), Nothing)
+
+                            Else
+                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS)), Nothing)
+
+                            End If
+                        End If
+                    Next
+                Next
+
+                Return db
+
+            Catch ex As Exception
+
+            End Try
+
+            Return db
+
+        End Function
+
+        Private Sub OnSaveRecord(ByVal d As Object, ByVal e As EventArgs)
+
+            Try
+
+                '读取表格数据源
+
+                Dim hs As New Expenses.ExpenseReport
+
+                ' The grid row only supplies the id. The record shown in the dialog is reloaded by
+                ' that id, so unmapped columns don't matter.
+                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+
+                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+
+                ' An id of zero or less means no matching column or no stored record, so no dialog
+                ' opens.
+                Dim Bool As Boolean = GetEntityId(hs) > 0L
+
+                If Bool Then
+                    Dim By As New ExpenseEntryForms.ExpenseEntryForm(hs, False)
+                    ShowFormDialog(By)
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        End Sub
+
+        Private Sub OnDeleteRecord(ByVal d As Object, ByVal e As EventArgs)
+
+            Try
+
+                '读取表格数据源
+
+                Dim hs As New Expenses.ExpenseReport
+
+                ' Unlike the other handlers, this one does not reload the record. The id and
+                ' project name come straight from the grid row.
+                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+
+                Dim Bool As Boolean = GetEntityId(hs) > 0L
+
+                If Bool Then
+                    Dim By As New CyteRo.MsgBoxGO(Localization.ResourceStrings.GetString(3424), CStr(ConcatThree(Localization.ResourceStrings.GetString(3710), GetRecordProjectName(hs), Localization.ResourceStrings.GetString(3724))))
+
+                    If ShowFormDialog(By) = DialogResult.OK Then
+
+                        ' The row is removed only when EntityExists returns True for the id. The
+                        ' current cell is read again after the confirmation closes.
+                        If EntityExists(GetEntityId(hs)) Then
+                            RemoveRowAt(GetGridRows(GetResultsGrid(Me)), GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+
+                            Dim amg As New CyteRo.MessageBoxOk(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3732))
+                            ShowFormDialog(amg)
+                        Else
+                            Dim err As New CyteRo.MsgBoxErr(Localization.ResourceStrings.GetString(1880), Localization.ResourceStrings.GetString(3744))
+                            ShowFormDialog(err)
+                        End If
+
+                    End If
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        End Sub
+
+        Private Sub OnEditRecord(ByVal d As Object, ByVal e As EventArgs)
+
+            Try
+
+                '读取表格数据源
+
+                Dim hs As New Expenses.ExpenseReport
+
+                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+
+                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+
+                Dim Bool As Boolean = GetEntityId(hs) > 0L
+
+                If Bool Then
+                    Dim By As New ExpenseEntry.ExpenseEntryForm(hs, False)
+
+                    If ShowFormDialog(By) = DialogResult.OK Then
+                        ' The row index is taken again from the current cell after the dialog
+                        ' closes and is paired with the edited record.
+                        CheckRecordFields(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))), hs)
+
+                        Dim amg As New CyteRo.MessageBoxOk(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3756))
+                        ShowFormDialog(amg)
+                    End If
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        End Sub
+
+        Private Sub OnExportRecord(ByVal d As Object, ByVal e As EventArgs)
+
+            Try
+
+                '读取表格数据源
+
+                Dim hs As New Expenses.ExpenseReport
+
+                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+
+                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+
+                Dim Bool As Boolean = GetEntityId(hs) > 0L
+
+                If Bool Then
+                    Dim By As New Vouchers.VoucherEditForm(hs, False)
+
+                    If ShowFormDialog(By) = DialogResult.OK Then
+                        CheckRecordFields(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))), hs)
+
+                        ' The status message is written before the confirmation box is shown.
+                        WriteMessage(Globals.AppContext.MessageTarget, Localization.ResourceStrings.GetString(3454), True)
+
+                        Dim amg As New CyteRo.MessageBoxOk(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(14842))
+                        ShowFormDialog(amg)
+                    End If
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        End Sub
+
+        Private Sub OnViewDetails(ByVal d As Object, ByVal e As EventArgs)
+
+            Try
+
+                '读取表格数据源
+
+                Dim hs As New Expenses.ExpenseReport
+
+                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+
+                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+
+                Dim Bool As Boolean = GetEntityId(hs) > 0L
+
+                If Bool Then
+                    Dim By As New DataGridForms.DataGridViewerForm(hs, False)
+                    ShowFormDialog(By)
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        End Sub
+
+    End Class
+End Namespace
