@@ -5,7 +5,7 @@ Public Class BSMusic
     Public Shared Function Trueduang() As Boolean
         Try
             If player_true Is Nothing Then
-
+                player_true = New SoundPlayer(My.Resources.Resources.duang_true)
             End If
             player_true.Play()
             Return True
@@ -16,7 +16,7 @@ Public Class BSMusic
     Public Shared Function Errorduang() As Boolean
         Try
             If player_error Is Nothing Then
-
+                player_error = New SoundPlayer(My.Resources.Resources.duang_error)
             End If
             player_error.Play()
             Return True

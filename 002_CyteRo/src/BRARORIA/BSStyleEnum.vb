@@ -357,6 +357,10 @@ Namespace BRARORIA
             Positions = If(positionValues Is Nothing, New Single() {}, positionValues)
         End Sub
 
+        Public Sub New(ByVal color1 As Color, ByVal color2 As Color)
+            Me.New(color1, color2, Nothing, Nothing)
+        End Sub
+
     End Structure
 
     ''' <summary>

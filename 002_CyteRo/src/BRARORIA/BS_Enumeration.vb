@@ -110,5 +110,9 @@ Friend Enum EnumControlState
 	HeightLight
 	Focused
 End Enum
+Public Enum BSLINETYPR
+	Solid
+	Dotted
+End Enum
 
 End Namespace

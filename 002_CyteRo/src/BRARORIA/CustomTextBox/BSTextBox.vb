@@ -38,10 +38,6 @@ Namespace BRARORIA.CustomTextBox
             BSLargeInteger
             BSString
         End Enum
-        Public Enum BSLINETYPR
-            Solid
-            Dotted
-        End Enum
 #End Region
         ''' <summary>正则表达式不符的时候显示的颜色</summary>
         <Category("BSCG")>
