@@ -36,191 +36,198 @@ Partial Class MainForm
     Public IsReportReady As Boolean
     Private _cachedState As Object
 
-    Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
-    Friend WithEvents TitleLabel As System.Windows.Forms.Label
-    Friend WithEvents MainToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents SubtitleLabel As System.Windows.Forms.Label
-    Friend WithEvents NewRecordButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents SaveRecordButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents MainStatusStrip As System.Windows.Forms.StatusStrip
-    Friend WithEvents StatusMessageLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents RefreshTimer As System.Windows.Forms.Timer
-    Friend WithEvents LoadWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents PageTabs As CyteRo.BSTabPage.TabControl
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Separator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusLabel5 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TabControl1 As CyteRo.BSTabPage.TabControl
     Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AboutMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ExportButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents UnlockButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents UnlockLimitMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents IncomeItemMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExpenseItemMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CashManagementMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CashIncomeMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CashExpenseMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CashRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ItemStatsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReceivableMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReceivableSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ReceivableItemMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PayableItemMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReceivableEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PayableEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReceivablePaymentMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PaymentStatsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RefreshButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents StatusLabelOne As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelTwo As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelThree As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelFour As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelSix As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelSeven As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelEight As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelNine As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusLabelTen As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents AboutMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UnlockMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IncomeItemMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpenseItemMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IncomeExpenseMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashIncomeEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashExpenseEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashIncomeExpenseRecordMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProjectIncomeExpenseStatsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReceivablePayableEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Separator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReceivableItemMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PayableItemMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReceivableEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PayableEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReceivablePayableRecordMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProjectReceiptPaymentStatsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents StatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel4 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel6 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel7 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel8 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel9 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel10 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ContactsMenu As New System.Windows.Forms.ToolStripMenuItem("通讯录")
+    Friend WithEvents DatabaseMenu As New System.Windows.Forms.ToolStripMenuItem("数据库设置")
 
     Public Sub New()
         InitializeComponent()
+        SettingsMenu.DropDownItems.AddRange({ContactsMenu, DatabaseMenu})
     End Sub
 
     Public Sub SaveRecord()
         If Not RecordChanged Then
             PendingRecord = New App.Export.ExportForm()
-            SavedRecord = AddTabPage(GetTabPages(GetTabControl(Me)), PendingRecord)
+            SavedRecord = TabControl1.TabPages.Add(PendingRecord)
             RecordChanged = True
         Else
-            If IsControlDisposed(SavedRecord) Then
+            If SavedRecord.IsDisposed Then
                 PendingRecord = New App.Export.ExportForm()
-                SavedRecord = AddTabPage(GetTabPages(GetTabControl(Me)), PendingRecord)
+                SavedRecord = TabControl1.TabPages.Add(PendingRecord)
             End If
-            ShowTabPage(GetTabPages(GetTabControl(Me)), SavedRecord)
+            TabControl1.TabPages.SetToTabPackShow(SavedRecord)
         End If
     End Sub
 
     Public Sub SaveItem()
         If Not ItemChanged Then
             PendingItem = New ProjectTree.ProjectTreeForm()
-            SavedItem = AddTabPage(GetTabPages(GetTabControl(Me)), PendingItem)
+            SavedItem = TabControl1.TabPages.Add(PendingItem)
             ItemChanged = True
         Else
-            If IsControlDisposed(SavedItem) Then
+            If SavedItem.IsDisposed Then
                 PendingItem = New ProjectTree.ProjectTreeForm()
-                SavedItem = AddTabPage(GetTabPages(GetTabControl(Me)), PendingItem)
+                SavedItem = TabControl1.TabPages.Add(PendingItem)
             End If
-            ShowTabPage(GetTabPages(GetTabControl(Me)), SavedItem)
+            TabControl1.TabPages.SetToTabPackShow(SavedItem)
         End If
     End Sub
 
     Public Sub SaveEntry()
         If Not EntryChanged Then
             PendingEntry = New App.Grid.GridForm()
-            SavedEntry = AddTabPage(GetTabPages(GetTabControl(Me)), PendingEntry)
+            SavedEntry = TabControl1.TabPages.Add(PendingEntry)
             EntryChanged = True
         Else
-            If IsControlDisposed(SavedEntry) Then
+            If SavedEntry.IsDisposed Then
                 PendingEntry = New App.Grid.GridForm()
-                SavedEntry = AddTabPage(GetTabPages(GetTabControl(Me)), PendingEntry)
+                SavedEntry = TabControl1.TabPages.Add(PendingEntry)
             End If
-            ShowTabPage(GetTabPages(GetTabControl(Me)), SavedEntry)
+            TabControl1.TabPages.SetToTabPackShow(SavedEntry)
         End If
     End Sub
 
     Public Sub SavePage()
         If Not PageChanged Then
             PendingPage = New SalesDashboard.DashboardForm()
-            SavedPage = AddTabPage(GetTabPages(GetTabControl(Me)), PendingPage)
+            SavedPage = TabControl1.TabPages.Add(PendingPage)
             PageChanged = True
         Else
-            If IsControlDisposed(CType(SavedPage, CyteRo.BSTabPage.TabPage)) Then
+            If CType(SavedPage, CyteRo.BSTabPage.TabPage).IsDisposed Then
                 PendingPage = New SalesDashboard.DashboardForm()
-                SavedPage = AddTabPage(GetTabPages(GetTabControl(Me)), PendingPage)
+                SavedPage = TabControl1.TabPages.Add(PendingPage)
             End If
-            ShowTabPage(GetTabPages(GetTabControl(Me)), CType(SavedPage, CyteRo.BSTabPage.TabPage))
+            TabControl1.TabPages.SetToTabPackShow(CType(SavedPage, CyteRo.BSTabPage.TabPage))
         End If
     End Sub
 
     Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         SavePage()
-        SetKeyPreview(Me, True)
+        Me.KeyPreview = True
     End Sub
 
     Private Sub ApplyHeader(text As String, image As Image)
         If image IsNot Nothing Then
-            SetItemImage(GetStatusLabel5(Me), image)
+            StatusLabel5.Image = image
         Else
-            SetItemImage(GetStatusLabel5(Me), GetReadyStatus())
+            StatusLabel5.Image = Global.Resources.LocalizedResources.就绪
         End If
         If text IsNot String.Empty Then
-            If CompareStrings(GetItemText(GetStatusLabel5(Me)), text, False) = 0 Then
-                StartTimer(GetHostForm(Me))
+            If String.Compare(StatusLabel5.Text, text, False) = 0 Then
+                Timer1.Start()
                 _failureCount = 0
             Else
-                StopTimer(GetHostForm(Me))
-                SetLabelIsLink(GetStatusLabel5(Me), False)
+                Timer1.Stop()
+                StatusLabel5.IsLink = False
             End If
-            SetItemText(GetStatusLabel5(Me), text)
+            StatusLabel5.Text = text
         Else
-            SetItemText(GetStatusLabel5(Me), "")
+            StatusLabel5.Text = ""
         End If
     End Sub
 
-    Private Sub ToggleVisibility(sender As Object, e As EventArgs)
-        SetLabelIsLink(GetStatusLabel5(Me), Not GetLabelIsLink(GetStatusLabel5(Me)))
+    Private Sub ToggleVisibility(sender As Object, e As EventArgs) Handles Timer1.Tick
+        StatusLabel5.IsLink = Not StatusLabel5.IsLink
         _failureCount += 1
-        If _failureCount >= 8 And Not GetLabelIsLink(GetStatusLabel5(Me)) Then
-            StopTimer(GetHostForm(Me))
+        If _failureCount >= 8 And Not StatusLabel5.IsLink Then
+            Timer1.Stop()
         End If
     End Sub
 
-    Private Sub OpenIncomeReport(sender As Object, e As EventArgs)
+    Private Sub OpenIncomeReport(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         SelectNextTab(GetTabPages(GetTabControl(Me)))
     End Sub
 
-    Private Sub OpenExpenseReport(sender As Object, e As EventArgs)
+    Private Sub OpenExpenseReport(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         SelectPreviousTab(GetTabPages(GetTabControl(Me)))
     End Sub
 
-    Private Sub OpenIncomeEntry(sender As Object, e As EventArgs)
+    Private Sub OpenIncomeEntry(sender As Object, e As EventArgs) Handles AboutMenu.Click
         Dim form As New App.Launcher.StartupForm()
-        ShowFormDialog(form)
+        form.ShowDialog()
     End Sub
 
-    Private Sub OnSaveEntryClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveEntryClick(sender As Object, e As EventArgs) Handles ContactsMenu.Click
         SaveEntry()
     End Sub
 
-    Private Sub OpenExpenseEntry(sender As Object, e As EventArgs)
+    Private Sub OpenExpenseEntry(sender As Object, e As EventArgs) Handles UnlockMenu.Click
         Dim form As New Payment.PaymentForm()
-        ShowFormDialog(form)
+        form.ShowDialog()
     End Sub
 
     Public Sub SaveDraft()
         If Not DraftChanged Then
             DraftBuffer = New Projects2.ProjectTreeForm()
-            SavedDraft = AddTabPage(GetTabPages(GetTabControl(Me)), DraftBuffer)
+            SavedDraft = TabControl1.TabPages.Add(DraftBuffer)
             DraftChanged = True
         Else
-            If IsControlDisposed(SavedDraft) Then
+            If SavedDraft.IsDisposed Then
                 DraftBuffer = New Projects2.ProjectTreeForm()
-                SavedDraft = AddTabPage(GetTabPages(GetTabControl(Me)), DraftBuffer)
+                SavedDraft = TabControl1.TabPages.Add(DraftBuffer)
             End If
-            ShowTabPage(GetTabPages(GetTabControl(Me)), SavedDraft)
+            TabControl1.TabPages.SetToTabPackShow(SavedDraft)
         End If
     End Sub
 
-    Private Sub OnSaveDraftClick(sender As Object, e As EventArgs)
+    Private Sub OpenDatabaseSettings(sender As Object, e As EventArgs) Handles DatabaseMenu.Click
+        Call New DatabaseConfig.DatabaseSettingsForm().ShowDialog()
+    End Sub
+
+    Private Sub OnSaveDraftClick(sender As Object, e As EventArgs) Handles IncomeItemMenu.Click
         SaveDraft()
     End Sub
 
-    Private Sub OnSaveItemClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveItemClick(sender As Object, e As EventArgs) Handles ExpenseItemMenu.Click
         SaveItem()
     End Sub
 
-    Private Sub OpenTransferEntry(sender As Object, e As EventArgs)
+    Private Sub OpenTransferEntry(sender As Object, e As EventArgs) Handles CashIncomeEntryMenu.Click, ToolStripButton4.Click
         Dim form As New LedgerApp.Forms.CategoryForm()
-        ShowFormDialog(form)
+        form.ShowDialog()
     End Sub
 
 End Class

@@ -116,9 +116,9 @@ Partial Class DatabaseSettingsForm
         Dim filePath As String = txtServer.Text.Trim
         If BsCheckBox1.Checked Then
             ' In standalone mode the stored path is treated as relative to the program folder.
-            filePath = Application.StartupPath & "<PATH_SEPARATOR>" & filePath
+            filePath = Application.StartupPath & IO.Path.DirectorySeparatorChar & filePath
         End If
-        Dim result As String = "<DATA_SOURCE_PREFIX>" & filePath & "<DATA_SOURCE_SUFFIX>"
+        Dim result As String = "Data Source=" & filePath & ";"
         Return result
     End Function
 
