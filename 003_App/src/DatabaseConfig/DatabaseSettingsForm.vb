@@ -85,7 +85,7 @@ Partial Class DatabaseSettingsForm
             Me.btnTest.Enabled = False
             进行建表()
 
-            Dim dlg As New MessageBoxOk("创建成功，创建过程没有遇到任何错误！", "消息内容")
+            Dim dlg As New MsgBoxOK("创建成功，创建过程没有遇到任何错误！", "消息内容")
 
             dlg.ShowDialog()
         Catch ex As Exception

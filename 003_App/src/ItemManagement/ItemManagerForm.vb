@@ -147,7 +147,7 @@ Namespace ItemManagement
                     TreeListView1.Nodes.Add(v)
                 End If
                 TreeListView1.EndUpdate()
-                Dim msg As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(28716))
+                Dim msg As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(28716))
                 msg.ShowDialog()
             End If
         End Sub
@@ -164,7 +164,7 @@ Namespace ItemManagement
                         TreeListView1.BeginUpdate()
                         tmp.SetData(New Object() {item.XiangMuMingCheng, item.Remark})
                         TreeListView1.EndUpdate()
-                        Dim msg As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
+                        Dim msg As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
                         msg.ShowDialog()
                     End If
                 End If
@@ -197,7 +197,7 @@ Namespace ItemManagement
                         tmp.Owner.Remove(tmp)
                         TreeListView1.FocusedNode = nextNode
                         TreeListView1.EndUpdate()
-                        Dim msg As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(28778))
+                        Dim msg As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(28778))
                         msg.ShowDialog()
                     End If
                 End If

@@ -282,7 +282,7 @@ Partial Class LedgerForm
                     TreeView1.SelectedNode = Nothing
                 End If
                 bf.AppContext.mtl.msw(ResourceStrings.qjg(3454), True)
-                Dim msg3 As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(3470))
+                Dim msg3 As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3470))
                 msg3.ShowDialog()
             Else
                 Dim k3j As New MsgBoxErr(ResourceStrings.qjg(1880), ResourceStrings.qjg(3484))

@@ -153,7 +153,7 @@ Partial Class PaymentForm
                     Dim ff As New QrCodeGenerator.QrCodeForm(qrText, Dingdanhao)
                     ff.ShowDialog()
                     If Configuration.RegistryConfig.VerifyStoredKey() Then
-                        Dim okBox As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(44714))
+                        Dim okBox As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(44714))
                         okBox.ShowDialog()
                     End If
                     BsButton1.Enabled = True
@@ -201,7 +201,7 @@ Partial Class PaymentForm
                     BSini.WriteINI(ResourceStrings.qjg(3222), ResourceStrings.qjg(41338), dd.ActivationCode)
                     Configuration.RegistryConfig.SaveValue(dd.ActivationCode)
                     If Configuration.RegistryConfig.VerifyStoredKey() Then
-                        Dim okBox As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(44870))
+                        Dim okBox As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(44870))
                         okBox.ShowDialog()
                         Exit Sub
                     End If
@@ -229,7 +229,7 @@ Partial Class PaymentForm
             BSini.WriteINI(ResourceStrings.qjg(3222), ResourceStrings.qjg(41338), spec.FanHuiCanShu1.Trim())
             Configuration.RegistryConfig.SaveValue(spec.FanHuiCanShu1.Trim())
             If Configuration.RegistryConfig.VerifyStoredKey() Then
-                Dim okBox As New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(44922))
+                Dim okBox As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(44922))
                 okBox.ShowDialog()
             Else
                 Dim errBox As New MsgBoxErr(ResourceStrings.qjg(1880), ResourceStrings.qjg(44936))

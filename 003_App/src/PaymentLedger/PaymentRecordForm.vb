@@ -321,7 +321,7 @@ Friend Class PaymentRecordForm
                         ' The row is removed only after the store delete has succeeded.
                         Me.BsDataGridView1.Rows.RemoveAt(Me.BsDataGridView1.CurrentCell.RowIndex)
 
-                        Dim msgOk As New CyteRo.MessageBoxOk("提示", Localization.ResourceStrings.qjg(3732))
+                        Dim msgOk As New CyteRo.MsgBoxOK("提示", Localization.ResourceStrings.qjg(3732))
                         msgOk.ShowDialog()
 
                     Else
@@ -367,7 +367,7 @@ Friend Class PaymentRecordForm
 
     Private Sub BsDataGridView1_BSDeleteOK() Handles BsDataGridView1.BSDeleteOK
 
-        Dim msg As New CyteRo.MessageBoxOk("提示", "刪除成功！")
+        Dim msg As New CyteRo.MsgBoxOK("提示", "刪除成功！")
         msg.ShowDialog()
 
     End Sub
@@ -420,7 +420,7 @@ Friend Class PaymentRecordForm
 
                 If fanhzhi Then
 
-                    Dim msg As New CyteRo.MessageBoxOk("提示", Localization.ResourceStrings.qjg(4694))
+                    Dim msg As New CyteRo.MsgBoxOK("提示", Localization.ResourceStrings.qjg(4694))
                     msg.ShowDialog()
 
                 Else

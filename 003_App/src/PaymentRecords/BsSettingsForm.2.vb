@@ -121,7 +121,7 @@ Namespace PaymentRecords
                         NavigationTree.SelectedNode = Nothing
                     End If
                     WriteMessage(bf.AppContext.mtl, cf.ResourceStrings.qjg(3454), True)
-                    Dim saved As New CyteRo.MessageBoxOk(cf.ResourceStrings.qjg(3462), cf.ResourceStrings.qjg(3470))
+                    Dim saved As New CyteRo.MsgBoxOK(cf.ResourceStrings.qjg(3462), cf.ResourceStrings.qjg(3470))
                     saved.ShowDialog()
                 Else
                     Dim failed As New CyteRo.MsgBoxErr(cf.ResourceStrings.qjg(1880), cf.ResourceStrings.qjg(3484))

@@ -131,7 +131,7 @@ Namespace PaymentRecords
                         If EntityExists(GetEntityId(hs)) Then
                             RemoveRowAt(GetGridRows(GetResultsGrid(Me)), GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
 
-                            Dim amg As New CyteRo.MessageBoxOk(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3732))
+                            Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3732))
                             ShowFormDialog(amg)
                         Else
                             Dim err As New CyteRo.MsgBoxErr(Localization.ResourceStrings.GetString(1880), Localization.ResourceStrings.GetString(3744))
@@ -169,7 +169,7 @@ Namespace PaymentRecords
                         ' closes and is paired with the edited record.
                         CheckRecordFields(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))), hs)
 
-                        Dim amg As New CyteRo.MessageBoxOk(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3756))
+                        Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3756))
                         ShowFormDialog(amg)
                     End If
                 End If
@@ -203,7 +203,7 @@ Namespace PaymentRecords
                         ' The status message is written before the confirmation box is shown.
                         WriteMessage(Globals.AppContext.MessageTarget, Localization.ResourceStrings.GetString(3454), True)
 
-                        Dim amg As New CyteRo.MessageBoxOk(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(14842))
+                        Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(14842))
                         ShowFormDialog(amg)
                     End If
                 End If

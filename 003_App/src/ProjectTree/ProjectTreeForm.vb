@@ -159,7 +159,7 @@ Partial Friend Class ProjectTreeForm
                 TreeListView1.Nodes.Add(newitem)
             End If
             TreeListView1.EndUpdate()
-            Dim mb As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(28716))
+            Dim mb As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(28716))
             mb.ShowDialog()
         End If
     End Sub
@@ -181,7 +181,7 @@ Partial Friend Class ProjectTreeForm
                     TreeListView1.BeginUpdate()
                     sn.SetData(New Object() {r.XiangMuMingCheng, r.Remark})
                     TreeListView1.EndUpdate()
-                    Dim mb As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(3756))
+                    Dim mb As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(3756))
                     mb.ShowDialog()
                 End If
             End If
@@ -215,7 +215,7 @@ Partial Friend Class ProjectTreeForm
                         sn.Owner.Remove(sn)
                         TreeListView1.FocusedNode = nextnode
                         TreeListView1.EndUpdate()
-                        Dim mbok As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(28778))
+                        Dim mbok As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(28778))
                         mbok.ShowDialog()
                     End If
                 End If

@@ -139,7 +139,7 @@ Friend Class ProjectTreeForm
                 TreeListView1.Nodes.Add(nd)
             End If
             TreeListView1.EndUpdate()
-            Dim msg As New CyteRo.MessageBoxOk("提示", "添加成功")
+            Dim msg As New CyteRo.MsgBoxOK("提示", "添加成功")
             msg.ShowDialog()
         End If
     End Sub
@@ -157,7 +157,7 @@ Friend Class ProjectTreeForm
                     TreeListView1.BeginUpdate()
                     nd.SetData(New Object() {ql.XiangMuMingCheng, ql.Remarks})
                     TreeListView1.EndUpdate()
-                    Dim msg As New CyteRo.MessageBoxOk("提示", "修改成功")
+                    Dim msg As New CyteRo.MsgBoxOK("提示", "修改成功")
                     msg.ShowDialog()
                 End If
             End If
@@ -189,7 +189,7 @@ Friend Class ProjectTreeForm
                     nd.Owner.Remove(nd)
                     TreeListView1.FocusedNode = nd0
                     TreeListView1.EndUpdate()
-                    Dim msg As New CyteRo.MessageBoxOk("提示", "删除成功")
+                    Dim msg As New CyteRo.MsgBoxOK("提示", "删除成功")
                     msg.ShowDialog()
                 End If
             Else

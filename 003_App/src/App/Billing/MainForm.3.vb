@@ -122,7 +122,7 @@ Namespace App.Billing
                         TreeView1.SelectedNode = Nothing
                     End If
                     AppendMessage(bf.AppContext.mtl, cf.ResourceStrings.GetString(3454), True)
-                    Dim done As New CyteRo.MessageBoxOk(cf.ResourceStrings.GetString(3462), cf.ResourceStrings.GetString(3470))
+                    Dim done As New CyteRo.MsgBoxOK(cf.ResourceStrings.GetString(3462), cf.ResourceStrings.GetString(3470))
                     done.ShowDialog()
                 Else
                     Dim failed As New CyteRo.MsgBoxErr(cf.ResourceStrings.GetString(1880), cf.ResourceStrings.GetString(3484))

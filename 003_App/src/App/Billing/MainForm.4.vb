@@ -79,7 +79,7 @@ Namespace App.Billing
                         Dim done As Boolean = RecordExists(report.Id)
                         If done Then
                             BsDataGridView1.Rows.RemoveAt(BsDataGridView1.CurrentCell.RowIndex)
-                            Dim okBox As MessageBoxOk = New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(3732))
+                            Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3732))
                             okBox.ShowDialog()
                         Else
                             Dim errorBox As MsgBoxErr = New MsgBoxErr(ResourceStrings.qjg(1880), ResourceStrings.qjg(3744))
@@ -101,7 +101,7 @@ Namespace App.Billing
                     If entryForm.ShowDialog() = DialogResult.OK Then
                         ' The report passed here is the same object that was given to the dialog.
                         CheckFieldValues(BsDataGridView1.CurrentCell.RowIndex, report)
-                        Dim okBox As MessageBoxOk = New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
+                        Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
                         okBox.ShowDialog()
                     End If
                 End If
@@ -119,7 +119,7 @@ Namespace App.Billing
                     If editDialog.ShowDialog() = DialogResult.OK Then
                         CheckFieldValues(BsDataGridView1.CurrentCell.RowIndex, report)
                         AppendMessage(bf.AppContext.mtl, ResourceStrings.qjg(3454), True)
-                        Dim okBox As MessageBoxOk = New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(3770))
+                        Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3770))
                         okBox.ShowDialog()
                     End If
                 End If

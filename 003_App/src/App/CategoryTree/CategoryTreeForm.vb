@@ -167,7 +167,7 @@ Partial Class CategoryTreeForm
             End If
             TreeListView1.EndUpdate()
 
-            Dim msg = New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(28716))
+            Dim msg = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(28716))
             msg.ShowDialog()
 
         End If
@@ -191,7 +191,7 @@ Partial Class CategoryTreeForm
                     n.SetData(New Object() {y.XiangMuMingCheng, y.Remark})
                     TreeListView1.EndUpdate()
 
-                    Dim msg = New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
+                    Dim msg = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
                     msg.ShowDialog()
 
                 End If
@@ -230,7 +230,7 @@ Partial Class CategoryTreeForm
                 TreeListView1.FocusedNode = nextNode
                 TreeListView1.EndUpdate()
 
-                Dim msg = New MessageBoxOk(ResourceStrings.qjg(3462), ResourceStrings.qjg(28778))
+                Dim msg = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(28778))
                 msg.ShowDialog()
             End If
         End If

@@ -231,7 +231,7 @@ Class GridForm
             DT.Rows.Add(row)
             ' Scrolls to the last row so the new record is visible.
             BsDataGridView1.FirstDisplayedScrollingRowIndex = BsDataGridView1.RowCount - 1
-            Dim msg As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(28716))
+            Dim msg As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(28716))
             msg.ShowDialog()
         End If
     End Sub
@@ -246,7 +246,7 @@ Class GridForm
                     ' The return value is ignored, so a failed refresh still shows the success
                     ' message.
                     UpdateRow(BsDataGridView1.CurrentCell.RowIndex, person)
-                    Dim msg As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(3756))
+                    Dim msg As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(3756))
                     msg.ShowDialog()
                 End If
             End If
@@ -264,7 +264,7 @@ Class GridForm
                     If PersonDataAccess.DeletePerson(person.ID) Then
                         ' The grid row is removed only after the database delete succeeds.
                         BsDataGridView1.Rows.RemoveAt(BsDataGridView1.CurrentCell.RowIndex)
-                        Dim msg As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(3732))
+                        Dim msg As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(3732))
                         msg.ShowDialog()
                     Else
                         Dim err As New MsgBoxErr(ResourceStrings.GetString(1880), ResourceStrings.GetString(3744))
@@ -302,7 +302,7 @@ Class GridForm
     End Sub
 
     Private Sub BsDataGridView1_BSDeleteOK() Handles BsDataGridView1.BSDeleteOK
-        Dim msg As New MessageBoxOk(ResourceStrings.GetString(3462), ResourceStrings.GetString(4522))
+        Dim msg As New MsgBoxOK(ResourceStrings.GetString(3462), ResourceStrings.GetString(4522))
         msg.ShowDialog()
     End Sub
 

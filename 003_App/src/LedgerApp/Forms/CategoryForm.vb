@@ -376,7 +376,7 @@ Friend Class CategoryForm
 
             AppContext.mtl.msw(qjg(3454), True)
 
-            Dim ok As New CyteRo.MessageBoxOk(qjg(3462), qjg(3470))
+            Dim ok As New CyteRo.MsgBoxOK(qjg(3462), qjg(3470))
             ok.ShowDialog()
             Return
 
