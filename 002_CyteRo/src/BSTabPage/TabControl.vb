@@ -69,8 +69,16 @@ Public Class TabControl
 	Public Sub New()
 		mPages = New TabPageCollection(Me)
 		Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
-		Me.Padding = New Padding(0, mTabHeight, 0, 0)
 	End Sub
+
+	''' <summary>
+	''' The page area below the strip.
+	''' </summary>
+	Public Overrides ReadOnly Property DisplayRectangle As Rectangle
+		Get
+			Return Rectangle.FromLTRB(0, mTabHeight, Me.ClientSize.Width, Math.Max(mTabHeight, Me.ClientSize.Height))
+		End Get
+	End Property
 
 	Public ReadOnly Property TabPages As TabPageCollection
 		Get
@@ -90,7 +98,7 @@ Public Class TabControl
 		End Get
 		Set(ByVal value As Integer)
 			mTabHeight = Math.Max(0, value)
-			Me.Padding = New Padding(0, mTabHeight, 0, 0)
+			PerformLayout()
 			Invalidate()
 		End Set
 	End Property
@@ -282,9 +290,11 @@ Public Class TabControl
 				g.DrawLine(p, 0, 0, Me.Width, 0)
 			End Using
 		End If
+		' The front tab is drawn last, over the tabs it overlaps.
 		For i As Integer = 0 To mPages.Count - 1
-			PaintTab(g, i)
+			If mPages(i) IsNot mSelected Then PaintTab(g, i)
 		Next
+		If mSelected IsNot Nothing Then PaintTab(g, mPages.IndexOf(mSelected))
 		If CloseButtonVisible Then PaintControlButton(g, ControlButtonRect(0), "×")
 		If DropButtonVisible Then PaintControlButton(g, ControlButtonRect(DropSlot()), "▼")
 	End Sub
