@@ -427,6 +427,8 @@ Public Class BSNavigationBarTop
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        ' The panel paints first, so the header below is drawn over it.
+        MyBase.OnPaint(e)
         '画背景
         Dim rB As New Rectangle(0, 0, Width, Height)
         ' Both gradient colors are the same, so this fills solid with the current fade color.
@@ -548,7 +550,6 @@ Public Class BSNavigationBarTop
             Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(P, 开始, 结束)
         End If
-        MyBase.OnPaint(e)
     End Sub
 
 

@@ -673,14 +673,15 @@ Namespace BRARORIA.CustomPanel
     ''' <summary>
     ''' The window region is rebuilt on every paint, so radius and size changes take effect on the
     ''' next repaint even though the BSCornerRadius setter only invalidates. The base background is
-    ''' painted first so a transparent BackColor shows the parent behind the corners.
+    ''' painted first so a transparent BackColor shows the parent behind the corners. The Paint
+    ''' event is raised last, so its handlers draw on top of the panel.
     ''' </summary>
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
-        MyBase.OnPaint(e)
         MyBase.OnPaintBackground(e)
         ResetRegion() 'Panel缩放时更新区域
         DrawBackGround(e.Graphics)
         DrawMinText(e.Graphics)
+        MyBase.OnPaint(e)
     End Sub
     Private Sub DrawBackGround(ByVal g As Graphics)
         GDIHelper.InitializeGraphics(g)

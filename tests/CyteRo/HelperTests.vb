@@ -1,0 +1,42 @@
+Imports System.IO
+Imports CyteRo
+
+Public Class HelperTests
+    <Fact>
+    Public Sub BSEncrypt_RoundTripsWithItsKeyOnly()
+        Dim secret As String = BSEncrypt.Encrypt("pass123 密码", "key")
+        Assert.Matches("^[0-9A-F]+$", secret)
+        Assert.Equal("pass123 密码", BSEncrypt.Decrypt(secret, "key"))
+        Assert.NotEqual("pass123 密码", BSEncrypt.Decrypt(secret, "other"))
+    End Sub
+
+    <Fact>
+    Public Sub BSMD5_HashesStringsAndFiles()
+        Assert.Equal("900150983cd24fb0d6963f7d28e17f72", BSMD5.Getstrmd5("abc"))
+        Dim file As String = Path.GetTempFileName()
+        System.IO.File.WriteAllText(file, "abc")
+        Assert.Equal("900150983cd24fb0d6963f7d28e17f72", BSMD5.Getmd5(file))
+        System.IO.File.Delete(file)
+        Assert.Equal("", BSMD5.Getmd5(file))
+    End Sub
+
+    <Fact>
+    Public Sub BSCSyntax_ColoursKeywordsCommentsAndStrings()
+        Using box As New RichTextBox With {.Text = "Dim s As String = ""x"" ' note"}
+            Call New BSCodeSyntax.BSCSyntax().HighLightRichEdit(box)
+            Assert.Equal("Dim s As String = ""x"" ' note", box.Text.TrimEnd())
+            box.Select(0, 3)
+            Assert.Equal(Color.Blue.ToArgb(), box.SelectionColor.ToArgb())
+            box.Select(4, 1)
+            Assert.Equal(Color.Black.ToArgb(), box.SelectionColor.ToArgb())
+            box.Select(box.Text.IndexOf("note"), 4)
+            Assert.Equal(Color.FromArgb(-13726889).ToArgb(), box.SelectionColor.ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BSMusic_PlaysBothSounds()
+        Assert.True(BSMusic.Trueduang())
+        Assert.True(BSMusic.Errorduang())
+    End Sub
+End Class
