@@ -31,7 +31,7 @@ Partial Friend Class SqliteDatabase
 
     Public Shared Function GetConfigSetting(ByVal key As Object) As String
         Dim exePath As String = Application.ExecutablePath
-        Dim cfa As Configuration = ConfigurationManager.OpenExeConfiguration(exePath)
+        Dim cfa As System.Configuration.Configuration = ConfigurationManager.OpenExeConfiguration(exePath)
 
         ' The config file is reopened on every call, so each lookup reads the file as it is now.
         Dim setting = cfa.AppSettings.[Settings].AllKeys
