@@ -10,8 +10,8 @@ Public Class BSCSyntax
     Private Const DELIMITER As String = ",(){}[]-+*%/='~!&|\<>?:;."
 
     '初始化头部和尾部字符串
-    ' Font 0 is declared without a name, so the box keeps its own font; an empty font table makes
-    ' Mono's RichTextBox reject the whole RTF and empty the box.
+    ' Font 0 is declared without a name, so the reader's default font is used; an empty font table
+    ' makes Mono's RichTextBox reject the whole RTF and empty the box.
     Private Const HEAD_FIRST As String = "{\rtf1\ansi\ansicpg936\deff0{\fonttbl{\f0\fnil;}}{\colortbl ;"
     Private Const HEAD_LAST As String = "}\viewkind4\uc1\pard\lang2052\f0\fs"
     Private Const HEAD_HTML As String = "<PRE>"
