@@ -76,7 +76,7 @@ Public Class OfficeExcelHelper
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetCellValue(ByVal row As Integer, ByVal col As Integer) As String
-        Return thisWorksheet.Cells(row, col).ToString()
+        Return Convert.ToString(thisWorksheet.Cells(row, col).Value2)
     End Function
     ''' <summary>
     ''' The template is copied to a timestamp name accurate to the second, and only the copy is
