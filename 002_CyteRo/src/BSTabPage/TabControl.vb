@@ -59,6 +59,22 @@ Public Class TabControl
 		Friend Sub Remove(ByVal page As TabPage)
 			Items.Remove(page)
 		End Sub
+
+		''' <summary>
+		''' Brings forward the tab after (step 1) or before (step -1) the current one, wrapping round.
+		''' </summary>
+		Private Sub SelectByStep(ByVal [step] As Integer)
+			If Count = 0 Then Return
+			SetToTabPackShow(Items((IndexOf(mOwner.mSelected) + [step] + Count) Mod Count))
+		End Sub
+
+		Public Sub SelectNextTab()
+			SelectByStep(1)
+		End Sub
+
+		Public Sub SelectPreviousTab()
+			SelectByStep(-1)
+		End Sub
 	End Class
 
 	Private ReadOnly mPages As TabPageCollection

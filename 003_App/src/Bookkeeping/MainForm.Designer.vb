@@ -178,11 +178,11 @@ Partial Class MainForm
     End Sub
 
     Private Sub OpenIncomeReport(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
-        SelectNextTab(GetTabPages(GetTabControl(Me)))
+        TabControl1.TabPages.SelectNextTab()
     End Sub
 
     Private Sub OpenExpenseReport(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
-        SelectPreviousTab(GetTabPages(GetTabControl(Me)))
+        TabControl1.TabPages.SelectPreviousTab()
     End Sub
 
     Private Sub OpenIncomeEntry(sender As Object, e As EventArgs) Handles AboutMenu.Click
