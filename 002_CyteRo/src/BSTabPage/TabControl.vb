@@ -186,19 +186,13 @@ Public Class TabControl
 		Invalidate()
 	End Sub
 
-	Private Sub SelectNext(ByVal stepBy As Integer)
-		If mPages.Count = 0 Then Return
-		Dim index As Integer = (mPages.IndexOf(mSelected) + stepBy + mPages.Count) Mod mPages.Count
-		mPages.SetToTabPackShow(mPages(index))
-	End Sub
-
 	Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
 		If KeyCloseEnabled AndAlso mSelected IsNot Nothing AndAlso (keyData = (Keys.Control Or Keys.W) OrElse keyData = (Keys.Control Or Keys.F4)) Then
 			mSelected.Form.Close()
 			Return True
 		End If
 		If KeyTabEnabled AndAlso (keyData = (Keys.Control Or Keys.Tab) OrElse keyData = (Keys.Control Or Keys.Shift Or Keys.Tab)) Then
-			SelectNext(If((keyData And Keys.Shift) = Keys.Shift, -1, 1))
+			If (keyData And Keys.Shift) = Keys.Shift Then mPages.SelectPreviousTab() Else mPages.SelectNextTab()
 			Return True
 		End If
 		Return MyBase.ProcessCmdKey(msg, keyData)
