@@ -1,6 +1,13 @@
 Imports CyteRo.BSTabPage
 
 Public Class TabControlTests
+    Private Class ClickableTabs
+        Inherits TabControl
+        Public Sub ClickAt(ByVal x As Integer, ByVal y As Integer)
+            OnMouseDown(New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        End Sub
+    End Class
+
     <Fact>
     Public Sub HostedForm_ComesForwardOnSetToTabPackShow_AndItsTabIsDisposedWhenItCloses()
         Using host As New Form(), tabs As New TabControl()
@@ -16,7 +23,6 @@ Public Class TabControlTests
             Assert.False(firstTab.Visible)
 
             tabs.TabPages.SetToTabPackShow(firstTab)
-            Assert.Same(firstTab, tabs.SelectedTab)
             Assert.True(firstTab.Visible)
             Assert.False(secondTab.Visible)
             Assert.Equal(tabs.ClientSize.Height - tabs.TabHeight, first.Height)
@@ -24,8 +30,35 @@ Public Class TabControlTests
             first.Close()
             Application.DoEvents()
             Assert.True(firstTab.IsDisposed)
-            Assert.Same(secondTab, tabs.SelectedTab)
+            Assert.True(secondTab.Visible)
             Assert.Equal(1, tabs.TabPages.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StripClicks_BringATabForward_AndCloseTheFrontPageOrTheTabClicked()
+        Using host As New Form() With {.ClientSize = New Size(600, 300)}, tabs As New ClickableTabs()
+            tabs.Dock = DockStyle.Fill
+            tabs.CloseButtonVisible = True
+            tabs.TabMinimumWidth = 100
+            tabs.TabMaximumWidth = 100
+            host.Controls.Add(tabs)
+            host.Show()
+            Dim pages As New List(Of TabPage)
+            For i As Integer = 1 To 3
+                pages.Add(tabs.TabPages.Add(New Form() With {.Text = "page " & i}))
+            Next
+
+            tabs.ClickAt(50, 12)
+            Assert.True(pages(0).Visible)
+            ' The close button at the right end of the strip closes the front page.
+            tabs.ClickAt(590, 12)
+            Assert.True(pages(0).IsDisposed)
+            ' The tabs now run 1 to 101 (page 2) and 101 to 201 (page 3); the close button of page 3
+            ' sits at 181 to 195.
+            tabs.ClickAt(190, 12)
+            Assert.True(pages(2).IsDisposed)
+            Assert.True(pages(1).Visible)
         End Using
     End Sub
 End Class

@@ -102,12 +102,6 @@ Public Class TabControl
 		End Get
 	End Property
 
-	Public ReadOnly Property SelectedTab As TabPage
-		Get
-			Return mSelected
-		End Get
-	End Property
-
 	Public Property TabHeight As Integer
 		Get
 			Return mTabHeight

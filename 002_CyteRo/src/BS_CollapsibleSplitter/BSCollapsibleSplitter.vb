@@ -10,16 +10,10 @@ Public Class BSCollapsibleSplitter
 	Private mHidden As Control
 	Private mDownAt As Point
 
-	Public ReadOnly Property State As SplitterState
-		Get
-			Return mState
-		End Get
-	End Property
-
 	''' <summary>
 	''' Collapses the control beside the splitter, or shows the one it collapsed.
 	''' </summary>
-	Public Sub ToggleState()
+	Private Sub ToggleState()
 		If mState = SplitterState.Expanded Then
 			mHidden = FindTarget()
 			If mHidden Is Nothing Then Return
