@@ -79,8 +79,8 @@ Friend Class CategoryForm
                 ' A conversion failure stops filling the remaining columns of this row, but the
                 ' partly filled record is still added.
                 Try
-                    For h = 0 To DataTable.Columns.Count - 1
-                        Dim colName As String = DataTable.Columns(h).ColumnName
+                    For j = 0 To DataTable.Columns.Count - 1
+                        Dim colName As String = DataTable.Columns(j).ColumnName
                         For Each map As Hashtable In r.Rows.ToArray
                             If map(qjg(3310)).ToString = colName Or map(qjg(3318)).ToString = colName Then
                                 Dim t As Type = GetType(ProjectRecord)
