@@ -289,14 +289,15 @@ Namespace CommonTools
     End Class
 
     ''' <summary>Draws the header and one row per visible node; a click focuses a row, a click on
-    ''' its box or a double click opens or closes it.</summary>
+    ''' its box or a double click opens or closes it; a scroll bar shows when the rows overflow.</summary>
     Public Class TreeListView
-        Inherits ScrollableControl
+        Inherits Control
         Implements ISupportInitialize
 
         Private Const Indent As Integer = 16
         Private _focused As Node
         Private _updating As Integer
+        Private ReadOnly _scroll As New VScrollBar With {.Dock = DockStyle.Right, .Visible = False}
 
         Public ReadOnly Property Nodes As NodeCollection
         Public ReadOnly Property Columns As TreeListColumnCollection
@@ -307,7 +308,8 @@ Namespace CommonTools
             Columns = New TreeListColumnCollection(Me)
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
             BackColor = SystemColors.Window
-            AutoScroll = True
+            Controls.Add(_scroll)
+            AddHandler _scroll.ValueChanged, Sub() Invalidate()
         End Sub
 
         Public Property FocusedNode As Node
@@ -346,20 +348,44 @@ Namespace CommonTools
 
         Friend Sub NodesChanged()
             If _updating > 0 Then Return
-            AutoScrollMinSize = New Size(0, RowHeight * (NodeCollection.VisibleNodes(Nodes).Count + 1))
+            UpdateScrollBar()
             Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnResize(e As EventArgs)
+            MyBase.OnResize(e)
+            UpdateScrollBar()
+        End Sub
+
+        ''' <summary>Shows the scroll bar when the rows need more height than there is.</summary>
+        Private Sub UpdateScrollBar()
+            Dim rows As Integer = NodeCollection.VisibleNodes(Nodes).Count
+            Dim page As Integer = Math.Max(1, (ClientSize.Height - RowHeight) \ RowHeight)
+            Dim top As Integer = Math.Max(0, Math.Min(_scroll.Value, rows - page))
+            _scroll.Value = 0
+            _scroll.Visible = rows > page
+            If rows > page Then
+                _scroll.Maximum = rows - 1
+                _scroll.LargeChange = page
+                _scroll.Value = top
+            End If
+        End Sub
+
+        Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
+            MyBase.OnMouseWheel(e)
+            If _scroll.Visible Then _scroll.Value = Math.Max(0, Math.Min(_scroll.Maximum - _scroll.LargeChange + 1, _scroll.Value - Math.Sign(e.Delta) * 3))
         End Sub
 
         ''' <summary>The width of each column: fixed ones keep Width, AutoSize ones share the rest.</summary>
         Private Function ColumnWidths() As Integer()
+            Dim free As Integer = ClientSize.Width - If(_scroll.Visible, _scroll.Width, 0)
             Dim widths(Columns.Count - 1) As Integer
-            Dim fixedWidth As Integer = 0
             Dim autoCount As Integer = 0
             For i As Integer = 0 To Columns.Count - 1
-                If Columns(i).AutoSize Then autoCount += 1 Else fixedWidth += Columns(i).Width
+                If Columns(i).AutoSize Then autoCount += 1 Else free -= Columns(i).Width
             Next
             For i As Integer = 0 To Columns.Count - 1
-                widths(i) = If(Columns(i).AutoSize, Math.Max(Columns(i).AutoSizeMinSize, (ClientSize.Width - fixedWidth) \ autoCount), Columns(i).Width)
+                widths(i) = If(Columns(i).AutoSize, Math.Max(Columns(i).AutoSizeMinSize, free \ autoCount), Columns(i).Width)
             Next
             Return widths
         End Function
@@ -369,12 +395,13 @@ Namespace CommonTools
             Dim g As Graphics = e.Graphics
             Dim h As Integer = RowHeight
             Dim widths() As Integer = ColumnWidths()
-            Dim y As Integer = h + AutoScrollPosition.Y
-            For Each n As Node In NodeCollection.VisibleNodes(Nodes)
-                If y + h > h AndAlso y < ClientSize.Height Then DrawRow(g, n, y, h, widths)
+            Dim rows As List(Of Node) = NodeCollection.VisibleNodes(Nodes)
+            Dim y As Integer = h
+            For i As Integer = _scroll.Value To rows.Count - 1
+                If y >= ClientSize.Height Then Exit For
+                DrawRow(g, rows(i), y, h, widths)
                 y += h
             Next
-            ' The header stays on top while the rows scroll.
             Dim x As Integer = 0
             For i As Integer = 0 To Columns.Count - 1
                 Dim r As New Rectangle(x, 0, widths(i), h)
@@ -410,7 +437,7 @@ Namespace CommonTools
         End Sub
 
         Private Function NodeAt(p As Point) As Node
-            Dim row As Integer = (p.Y - AutoScrollPosition.Y) \ RowHeight - 1
+            Dim row As Integer = p.Y \ RowHeight - 1 + _scroll.Value
             Dim rows As List(Of Node) = NodeCollection.VisibleNodes(Nodes)
             If p.Y < RowHeight OrElse row < 0 OrElse row >= rows.Count Then Return Nothing
             Return rows(row)

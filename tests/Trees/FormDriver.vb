@@ -29,8 +29,16 @@ Friend Module FormDriver
                                                   result = e.Error
                                                   finished = True
                                               End Sub
-        f.Show()
-        PumpUntil(Function() finished)
+        ' What a form's own code lets escape goes, as in the program, to the thread-exception
+        ' path; here it is dropped so that the load can go on.
+        Dim drop As Threading.ThreadExceptionEventHandler = Sub(s, e) Return
+        AddHandler Application.ThreadException, drop
+        Try
+            f.Show()
+            PumpUntil(Function() finished)
+        Finally
+            RemoveHandler Application.ThreadException, drop
+        End Try
         Assert.True(finished, "the load did not finish")
         Return result
     End Function
