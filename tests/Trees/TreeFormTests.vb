@@ -76,12 +76,18 @@ Public Class TreeFormTests
     End Sub
 
     <Theory, MemberData(NameOf(TreeForms))>
-    Public Sub MoveUpAndDown_KeepTheOrderWhenTheSortOrdersCannotBeSwapped(formType As Type)
+    Public Sub MoveUp_KeepsTheOrderWhenTheSortOrdersCannotBeSwapped(formType As Type)
         Using f = Open(formType)
-            Dim n = Seed(f)
-            Tree(f).FocusedNode = n(3)
+            Tree(f).FocusedNode = Seed(f)(3)
             Click(f, "ToolStripButton4")
-            Tree(f).FocusedNode = n(2)
+            Assert.Equal("1(2,3(4)),5", Shape(Tree(f).Nodes))
+        End Using
+    End Sub
+
+    <Theory, MemberData(NameOf(TreeForms))>
+    Public Sub MoveDown_KeepsTheOrderWhenTheSortOrdersCannotBeSwapped(formType As Type)
+        Using f = Open(formType)
+            Tree(f).FocusedNode = Seed(f)(2)
             Click(f, "ToolStripButton5")
             Assert.Equal("1(2,3(4)),5", Shape(Tree(f).Nodes))
         End Using
