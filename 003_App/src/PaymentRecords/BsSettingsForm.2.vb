@@ -16,7 +16,7 @@ Namespace PaymentRecords
                 End If
             Next
 
-            Dim notFound As New CyteRo.MsgBoxTS(cf.ResourceStrings.qjg(3358), cf.ResourceStrings.qjg(3370) & searchText)
+            Dim notFound As New CyteRo.MsgBoxTS(Localization.ResourceStrings.qjg(3358), Localization.ResourceStrings.qjg(3370) & searchText)
             notFound.ShowDialog()
         End Sub
 
@@ -38,7 +38,7 @@ Namespace PaymentRecords
             Return Nothing
         End Function
 
-        Private Sub OnTreeAfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+        Private Sub OnTreeAfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeView1.AfterSelect
 
             If e.Node Is Nothing Then
                 Return
@@ -62,34 +62,34 @@ Namespace PaymentRecords
             Dim record As New Expenses.ExpenseReport
             ' Formatting with the resource pattern and parsing back with CDate keeps only the date
             ' parts that pattern contains.
-            record.AddDate = CDate(Format(Now, cf.ResourceStrings.qjg(1838)))
-            record.OccurDate = CDate(Format(DateTimePicker1.Value, cf.ResourceStrings.qjg(1838)))
-            record.ProjectName = BsTextBox1.Text
-            record.Type = cf.ResourceStrings.qjg(4286)
+            record.TianJiaRiQi = CDate(Format(Now, Localization.ResourceStrings.qjg(1838)))
+            record.FaShengRiQi = CDate(Format(DateTimePicker1.Value, Localization.ResourceStrings.qjg(1838)))
+            record.XiangMuMingCheng = BsTextBox1.Text
+            record.LeiXing = Localization.ResourceStrings.qjg(4286)
             ' If parsing fails, Amount stays 0, and RefreshView reports that as a missing amount.
             Decimal.TryParse(BsTextBox4.Text, record.Amount)
-            record.OriginalAmount = record.Amount
+            record.YuanShiJinE = record.Amount
             record.Remark = RichTextBoxEx1.Text
             record.RemarkRtf = RichTextBoxEx1.Rtf
             Return record
         End Function
 
-        Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton1.Click
             RefreshView()
         End Sub
 
-        Private Sub OnRefreshKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Private Sub OnRefreshKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox4.BSDownEnter
             RefreshView()
         End Sub
 
         Private Sub RefreshView()
 
-            If Not IsServiceOk() Then
-                ' This limit applies only when IsServiceOk returns False. A range of 5 days or
-                ' more from GetCurrentDayRange blocks the save.
-                Dim range As CyteRo.DateRange = CType(GetCurrentDayRange(), CyteRo.DateRange)
-                If CountDaysBetween(GetRangeStart(range), GetRangeEnd(range)) >= 5 Then
-                    Dim limitMessage As New CyteRo.MsgBoxTS(cf.ResourceStrings.qjg(3358), cf.ResourceStrings.qjg(3388) & CDbl(5).ToString() & cf.ResourceStrings.qjg(3416))
+            If Not Configuration.RegistryConfig.VerifyStoredKey() Then
+                ' This limit applies only without a verified key. Five or more records already
+                ' saved today block the save.
+                Dim range As CyteRo.DateRange = CType(CyteRo.BSTools.GetCurrentDayRange(), CyteRo.DateRange)
+                If ExpenseTracker.ExpenseDataAccess.CountBetweenDates(range.StartDate, range.EndDate) >= 5 Then
+                    Dim limitMessage As New CyteRo.MsgBoxTS(Localization.ResourceStrings.qjg(3358), Localization.ResourceStrings.qjg(3388) & CDbl(5).ToString() & Localization.ResourceStrings.qjg(3416))
                     limitMessage.ShowDialog()
                     Return
                 End If
@@ -100,17 +100,17 @@ Namespace PaymentRecords
 
             ' A blank name is checked before a zero amount, so a record missing both shows only
             ' the name message. An unparsable amount arrives here as 0.
-            If Trim(record.ProjectName) <> "" And record.Amount <> 0 Then
+            If Trim(record.XiangMuMingCheng) <> "" And record.Amount <> 0 Then
 
                 If BsCheckBox2.Checked Then
-                    Dim confirm As New CyteRo.MsgBoxGO(cf.ResourceStrings.qjg(3424), cf.ResourceStrings.qjg(3436) & record.Amount.ToString())
+                    Dim confirm As New CyteRo.MsgBoxGO(Localization.ResourceStrings.qjg(3424), Localization.ResourceStrings.qjg(3436) & record.Amount.ToString())
                     If confirm.ShowDialog() <> DialogResult.OK Then
                         Return
                     End If
                 End If
 
-                If IsNumericValue(record) Then
-                    _totalAmount = ToDecimalAmount(cf.ResourceStrings.qjg(4286))
+                If ExpenseTracker.ExpenseDataAccess.InsertRecordFromObject(record) Then
+                    _totalAmount = ExpenseTracker.ExpenseDataAccess.SumAmountByName(Localization.ResourceStrings.qjg(4286))
                     BsTextBox2.Text = _totalAmount.ToString()
                     BsTextBox4.Text = ""
                     RichTextBoxEx1.Text = ""
@@ -118,22 +118,22 @@ Namespace PaymentRecords
                     ' Amount and remark are always cleared.
                     If Not BsCheckBox1.Checked Then
                         BsTextBox1.Text = ""
-                        NavigationTree.SelectedNode = Nothing
+                        TreeView1.SelectedNode = Nothing
                     End If
-                    WriteMessage(bf.AppContext.mtl, cf.ResourceStrings.qjg(3454), True)
-                    Dim saved As New CyteRo.MsgBoxOK(cf.ResourceStrings.qjg(3462), cf.ResourceStrings.qjg(3470))
+                    bf.AppContext.mtl.msw(Localization.ResourceStrings.qjg(3454), True)
+                    Dim saved As New CyteRo.MsgBoxOK(Localization.ResourceStrings.qjg(3462), Localization.ResourceStrings.qjg(3470))
                     saved.ShowDialog()
                 Else
-                    Dim failed As New CyteRo.MsgBoxErr(cf.ResourceStrings.qjg(1880), cf.ResourceStrings.qjg(3484))
+                    Dim failed As New CyteRo.MsgBoxErr(Localization.ResourceStrings.qjg(1880), Localization.ResourceStrings.qjg(3484))
                     failed.ShowDialog()
                 End If
 
-            ElseIf Trim(record.ProjectName) = "" Then
-                Dim noName As New CyteRo.MsgBoxTS(cf.ResourceStrings.qjg(3358), cf.ResourceStrings.qjg(3498))
+            ElseIf Trim(record.XiangMuMingCheng) = "" Then
+                Dim noName As New CyteRo.MsgBoxTS(Localization.ResourceStrings.qjg(3358), Localization.ResourceStrings.qjg(3498))
                 noName.ShowDialog()
 
             ElseIf record.Amount = 0 Then
-                Dim noAmount As New CyteRo.MsgBoxTS(cf.ResourceStrings.qjg(3358), cf.ResourceStrings.qjg(14820))
+                Dim noAmount As New CyteRo.MsgBoxTS(Localization.ResourceStrings.qjg(3358), Localization.ResourceStrings.qjg(14820))
                 noAmount.ShowDialog()
             End If
         End Sub
@@ -142,16 +142,16 @@ Namespace PaymentRecords
         ''' Each option checkbox stores one of two resource values under the same section, each
         ''' under its own key.
         ''' </summary>
-        Private Sub OnFirstSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs)
-            WriteIniValue(cf.ResourceStrings.qjg(3222), cf.ResourceStrings.qjg(14754), CStr(IIf(BsCheckBox1.Checked, cf.ResourceStrings.qjg(3260), cf.ResourceStrings.qjg(3546))))
+        Private Sub OnFirstSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox1.Click
+            CyteRo.BSini.WriteINI(Localization.ResourceStrings.qjg(3222), Localization.ResourceStrings.qjg(14754), CStr(IIf(BsCheckBox1.Checked, Localization.ResourceStrings.qjg(3260), Localization.ResourceStrings.qjg(3546))))
         End Sub
 
-        Private Sub OnSecondSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs)
-            WriteIniValue(cf.ResourceStrings.qjg(3222), cf.ResourceStrings.qjg(14776), CStr(IIf(BsCheckBox2.Checked, cf.ResourceStrings.qjg(3260), cf.ResourceStrings.qjg(3546))))
+        Private Sub OnSecondSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox2.Click
+            CyteRo.BSini.WriteINI(Localization.ResourceStrings.qjg(3222), Localization.ResourceStrings.qjg(14776), CStr(IIf(BsCheckBox2.Checked, Localization.ResourceStrings.qjg(3260), Localization.ResourceStrings.qjg(3546))))
         End Sub
 
-        Private Sub OnThirdSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs)
-            WriteIniValue(cf.ResourceStrings.qjg(3222), cf.ResourceStrings.qjg(14798), CStr(IIf(BsCheckBox5.Checked, cf.ResourceStrings.qjg(3260), cf.ResourceStrings.qjg(3546))))
+        Private Sub OnThirdSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox5.Click
+            CyteRo.BSini.WriteINI(Localization.ResourceStrings.qjg(3222), Localization.ResourceStrings.qjg(14798), CStr(IIf(BsCheckBox5.Checked, Localization.ResourceStrings.qjg(3260), Localization.ResourceStrings.qjg(3546))))
         End Sub
 
         ''' <summary>
@@ -159,38 +159,36 @@ Namespace PaymentRecords
         ''' result to the matching handler on the UI thread. The four branches cover every
         ''' combination of blank BsTextBox5 and BsCheckBox4, so exactly one query runs.
         ''' </summary>
-        Private Sub RunBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Private Sub RunBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
             If BsCheckBox3.Checked Then
                 If Trim(BsTextBox5.Text) = "" And Not BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableRowChanging), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNameBetweenDates(cf.ResourceStrings.qjg(4286), DateTimePicker1.Value, SecondDatePicker.Value, cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNameBetweenDates(Localization.ResourceStrings.qjg(4286), DateTimePicker2.Value, DateTimePicker3.Value, Localization.ResourceStrings.qjg(3552))})
                 ElseIf Trim(BsTextBox5.Text) <> "" And Not BsCheckBox4.Checked Then
-                    ' In this branch BsTextBox5 must convert with CDate. If it doesn't, the
-                    ' exception ends DoWork and reaches OnWorkCompleted as e.Error.
-                    Me.Invoke(New EventHandler(AddressOf OnTableRowDeleted), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNameAndDates(cf.ResourceStrings.qjg(4286), ToDateString(DateTimePicker1.Value), SecondDatePicker.Value, CDate(Trim(BsTextBox5.Text)), cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNameAndDates(Localization.ResourceStrings.qjg(4286), Trim(BsTextBox5.Text), DateTimePicker2.Value, DateTimePicker3.Value, Localization.ResourceStrings.qjg(3552))})
                 ElseIf Trim(BsTextBox5.Text) = "" And BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableRowDeleting), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNumberBetweenDates(cf.ResourceStrings.qjg(4286), DateTimePicker1.Value, SecondDatePicker.Value, cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNumberBetweenDates(Localization.ResourceStrings.qjg(4286), DateTimePicker2.Value, DateTimePicker3.Value, Localization.ResourceStrings.qjg(3552))})
                 ElseIf Trim(BsTextBox5.Text) <> "" And BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableColumnChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByFullCriteria(cf.ResourceStrings.qjg(4286), ToDateString(DateTimePicker1.Value), SecondDatePicker.Value, CDate(Trim(BsTextBox5.Text)), cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByFullCriteria(Localization.ResourceStrings.qjg(4286), Trim(BsTextBox5.Text), DateTimePicker2.Value, DateTimePicker3.Value, Localization.ResourceStrings.qjg(3552))})
                 End If
             Else
                 If Trim(BsTextBox5.Text) = "" And Not BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableColumnChanging), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByKeyword(cf.ResourceStrings.qjg(4286), cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByKeyword(Localization.ResourceStrings.qjg(4286), Localization.ResourceStrings.qjg(3552))})
                 ElseIf Trim(BsTextBox5.Text) <> "" And Not BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableInitialized), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByItemAndName(cf.ResourceStrings.qjg(4286), Trim(BsTextBox5.Text), cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByItemAndName(Localization.ResourceStrings.qjg(4286), Trim(BsTextBox5.Text), Localization.ResourceStrings.qjg(3552))})
                 ElseIf Trim(BsTextBox5.Text) = "" And BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableClearing), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNumber(cf.ResourceStrings.qjg(4286), cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNumber(Localization.ResourceStrings.qjg(4286), Localization.ResourceStrings.qjg(3552))})
                 ElseIf Trim(BsTextBox5.Text) <> "" And BsCheckBox4.Checked Then
-                    Me.Invoke(New EventHandler(AddressOf OnTableCleared), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNameAndNumber(cf.ResourceStrings.qjg(4286), Trim(BsTextBox5.Text), cf.ResourceStrings.qjg(3552))})
+                    Me.Invoke(New EventHandler(AddressOf OnDataSourceChanged), New Object() {ExpenseTracker.ExpenseDataAccess.QueryRecordsByNameAndNumber(Localization.ResourceStrings.qjg(4286), Trim(BsTextBox5.Text), Localization.ResourceStrings.qjg(3552))})
                 End If
             End If
         End Sub
 
-        Private Sub OnWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Private Sub OnWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
             ' The progress form may have been closed and disposed while the query ran.
             If _currentSelection IsNot Nothing Then
                 If Not _currentSelection.IsDisposed Then
-                    _currentSelection.Refresh()
+                    _currentSelection.ForceClose()
                 End If
             End If
         End Sub
@@ -199,10 +197,10 @@ Namespace PaymentRecords
             ' The table is kept in _dataSource as well as bound to the grid.
             _dataSource = table
 
-            ResultsGrid.DataSource = _dataSource
+            BsDataGridView1.DataSource = _dataSource
         End Sub
 
-        Private Sub StartWorker(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub StartWorker(ByVal sender As Object, ByVal e As EventArgs) Handles BsButton3.Click
             ' A click while the worker is busy is ignored. The progress form is reused unless it
             ' was never made or has already been disposed by closing.
             If Not BackgroundWorker1.IsBusy Then
@@ -222,18 +220,18 @@ Namespace PaymentRecords
 
         Private Function CheckRecordFields(ByVal rowIndex As Integer, ByVal record As Expenses.ExpenseReport) As Boolean
             Try
-                Dim lastColumn As Integer = ResultsGrid.Columns.Count - 1
+                Dim lastColumn As Integer = BsDataGridView1.Columns.Count - 1
                 For columnIndex As Integer = 0 To lastColumn
-                    Dim header As String = CStr(ResultsGrid.Columns(columnIndex).HeaderText)
-                    For Each field As Hashtable In CType(ToHashtableArray(record.Records), Hashtable())
+                    Dim header As String = CStr(BsDataGridView1.Columns(columnIndex).HeaderText)
+                    For Each field As Hashtable In CType(ProjectData.ProjectRecord.ToHashtableArray(record.Records), Hashtable())
                         ' A field matches on either key, but the value is always read from the
                         ' property named by key 3318.
-                        If field(cf.ResourceStrings.qjg(3310)).ToString() = header Or field(cf.ResourceStrings.qjg(3318)).ToString() = header Then
+                        If field(Localization.ResourceStrings.qjg(3310)).ToString() = header Or field(Localization.ResourceStrings.qjg(3318)).ToString() = header Then
                             Dim recordType As Type = GetType(Expenses.ExpenseReport)
                             ' Cells are looked up by header text, so each column's name must equal
                             ' its header. A missing property makes GetProperty return Nothing,
                             ' which throws.
-                            ResultsGrid.Rows(rowIndex).Cells(header).Value = recordType.GetProperty(field(cf.ResourceStrings.qjg(3318)).ToString()).GetValue(record, Nothing)
+                            BsDataGridView1.Rows(rowIndex).Cells(header).Value = recordType.GetProperty(field(Localization.ResourceStrings.qjg(3318)).ToString()).GetValue(record, Nothing)
                         End If
                     Next
                 Next

@@ -14,7 +14,7 @@ Namespace PaymentRecords
             Try
                 ' This is the index of the last column. With no columns the loop is skipped and an
                 ' empty record is returned.
-                Dim LastNum As Integer = GetBaseCount(GetGridColumns(GetResultsGrid(Me))) - 1
+                Dim LastNum As Integer = BsDataGridView1.Columns.Count - 1
 
                 Dim DateTimeS As String
 
@@ -29,39 +29,39 @@ Namespace PaymentRecords
                 Dim STypeStr As String
 
                 For i1 As Integer = 0 To LastNum
-                    DateTimeS = CStr(GetColumnHeaderText(GetGridColumnAt(GetGridColumns(GetResultsGrid(Me)), i1)))
+                    DateTimeS = CStr(BsDataGridView1.Columns(i1).HeaderText)
 
                     ' The entries are read from the new record's Records for every column, not
                     ' once for the whole row.
-                    HTs = CType(ToHashtableArray(db.Records), Hashtable())
+                    HTs = CType(ProjectData.ProjectRecord.ToHashtableArray(db.Records), Hashtable())
 
                     For I As Integer = 0 To HTs.Length - 1
                         HT = HTs(I)
 
                         ' An entry matches on either key. Because Or does not short-circuit, both
                         ' lookups run on every entry.
-                        Eval = GetHashtableItem(HT, Localization.ResourceStrings.GetString(3310)).ToString() = DateTimeS Or GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString() = DateTimeS
+                        Eval = HT(Localization.ResourceStrings.GetString(3310)).ToString() = DateTimeS Or HT(Localization.ResourceStrings.GetString(3318)).ToString() = DateTimeS
 
                         If Eval Then
                             TypeMy = GetType(Expenses.ExpenseReport)
 
-                            STypeStr = GetHashtableItem(HT, Localization.ResourceStrings.GetString(3326)).ToString()
+                            STypeStr = HT(Localization.ResourceStrings.GetString(3326)).ToString()
 
                             ' The property name always comes from key 3318, even when the match
                             ' was on key 3310. The cell is found by the header text.
                             If STypeStr = Localization.ResourceStrings.GetString(3334) Then
-                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, ToInt(GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS))), Nothing)
+                                TypeMy.GetProperty(HT(Localization.ResourceStrings.GetString(3318)).ToString()).SetValue(db, CInt(BsDataGridView1.Rows(rowIndex).Cells(DateTimeS).Value), Nothing)
 
                             ElseIf STypeStr = Localization.ResourceStrings.GetString(3342) Then
-                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, ToDecimalValue(GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS))), Nothing)
+                                TypeMy.GetProperty(HT(Localization.ResourceStrings.GetString(3318)).ToString()).SetValue(db, CDec(BsDataGridView1.Rows(rowIndex).Cells(DateTimeS).Value), Nothing)
 
                             ElseIf STypeStr = Localization.ResourceStrings.GetString(3350) Then
-                                ' Date cells are parsed, formatted and turned back into text
+                                ' Date cells are parsed, formatted and parsed back into a date
                                 ' before they are assigned.
-                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, ToDateTimeText(FormatText(ToDateValue2(GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS))), Localization.ResourceStrings.GetString(1838))), Nothing)
+                                TypeMy.GetProperty(HT(Localization.ResourceStrings.GetString(3318)).ToString()).SetValue(db, CDate(Format(CDate(BsDataGridView1.Rows(rowIndex).Cells(DateTimeS).Value), Localization.ResourceStrings.GetString(1838))), Nothing)
 
                             Else
-                                SetPropertyValue(TypeMy.GetProperty(GetHashtableItem(HT, Localization.ResourceStrings.GetString(3318)).ToString()), db, GetCellValue(GetCellByName(GetRowCells(GetGridRowAt(GetGridRows(GetResultsGrid(Me)), rowIndex)), DateTimeS)), Nothing)
+                                TypeMy.GetProperty(HT(Localization.ResourceStrings.GetString(3318)).ToString()).SetValue(db, BsDataGridView1.Rows(rowIndex).Cells(DateTimeS).Value, Nothing)
 
                             End If
                         End If
@@ -78,7 +78,7 @@ Namespace PaymentRecords
 
         End Function
 
-        Private Sub OnSaveRecord(ByVal d As Object, ByVal e As EventArgs)
+        Private Sub OnSaveRecord(ByVal d As Object, ByVal e As EventArgs) Handles 详细信息ToolStripMenuItem.Click
 
             Try
 
@@ -88,17 +88,17 @@ Namespace PaymentRecords
 
                 ' The grid row only supplies the id. The record shown in the dialog is reloaded by
                 ' that id, so unmapped columns don't matter.
-                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+                hs = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
 
-                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+                hs = CType(ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(hs.Id), Expenses.ExpenseReport)
 
                 ' An id of zero or less means no matching column or no stored record, so no dialog
                 ' opens.
-                Dim Bool As Boolean = GetEntityId(hs) > 0L
+                Dim Bool As Boolean = hs.Id > 0L
 
                 If Bool Then
                     Dim By As New ExpenseEntryForms.ExpenseEntryForm(hs, False)
-                    ShowFormDialog(By)
+                    By.ShowDialog()
                 End If
 
             Catch ex As Exception
@@ -107,7 +107,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnDeleteRecord(ByVal d As Object, ByVal e As EventArgs)
+        Private Sub OnDeleteRecord(ByVal d As Object, ByVal e As EventArgs) Handles 删除记录ToolStripMenuItem.Click
 
             Try
 
@@ -117,25 +117,25 @@ Namespace PaymentRecords
 
                 ' Unlike the other handlers, this one does not reload the record. The id and
                 ' project name come straight from the grid row.
-                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+                hs = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
 
-                Dim Bool As Boolean = GetEntityId(hs) > 0L
+                Dim Bool As Boolean = hs.Id > 0L
 
                 If Bool Then
-                    Dim By As New CyteRo.MsgBoxGO(Localization.ResourceStrings.GetString(3424), CStr(ConcatThree(Localization.ResourceStrings.GetString(3710), GetRecordProjectName(hs), Localization.ResourceStrings.GetString(3724))))
+                    Dim By As New CyteRo.MsgBoxGO(Localization.ResourceStrings.GetString(3424), CStr(ProjectData.ProjectRecord.ConcatThree(Localization.ResourceStrings.GetString(3710), hs.XiangMuMingCheng, Localization.ResourceStrings.GetString(3724))))
 
-                    If ShowFormDialog(By) = DialogResult.OK Then
+                    If By.ShowDialog() = DialogResult.OK Then
 
-                        ' The row is removed only when EntityExists returns True for the id. The
+                        ' The row is removed only when DeleteRecord returns True for the id. The
                         ' current cell is read again after the confirmation closes.
-                        If EntityExists(GetEntityId(hs)) Then
-                            RemoveRowAt(GetGridRows(GetResultsGrid(Me)), GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+                        If ExpenseTracker.ExpenseDataAccess.DeleteRecord(hs.Id) Then
+                            BsDataGridView1.Rows.RemoveAt(BsDataGridView1.CurrentCell.RowIndex)
 
                             Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3732))
-                            ShowFormDialog(amg)
+                            amg.ShowDialog()
                         Else
                             Dim err As New CyteRo.MsgBoxErr(Localization.ResourceStrings.GetString(1880), Localization.ResourceStrings.GetString(3744))
-                            ShowFormDialog(err)
+                            err.ShowDialog()
                         End If
 
                     End If
@@ -147,7 +147,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnEditRecord(ByVal d As Object, ByVal e As EventArgs)
+        Private Sub OnEditRecord(ByVal d As Object, ByVal e As EventArgs) Handles 修改信息ToolStripMenuItem.Click
 
             Try
 
@@ -155,22 +155,22 @@ Namespace PaymentRecords
 
                 Dim hs As New Expenses.ExpenseReport
 
-                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+                hs = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
 
-                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+                hs = CType(ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(hs.Id), Expenses.ExpenseReport)
 
-                Dim Bool As Boolean = GetEntityId(hs) > 0L
+                Dim Bool As Boolean = hs.Id > 0L
 
                 If Bool Then
                     Dim By As New ExpenseEntry.ExpenseEntryForm(hs, False)
 
-                    If ShowFormDialog(By) = DialogResult.OK Then
+                    If By.ShowDialog() = DialogResult.OK Then
                         ' The row index is taken again from the current cell after the dialog
                         ' closes and is paired with the edited record.
-                        CheckRecordFields(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))), hs)
+                        CheckRecordFields(BsDataGridView1.CurrentCell.RowIndex, hs)
 
                         Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3756))
-                        ShowFormDialog(amg)
+                        amg.ShowDialog()
                     End If
                 End If
 
@@ -180,7 +180,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnExportRecord(ByVal d As Object, ByVal e As EventArgs)
+        Private Sub OnExportRecord(ByVal d As Object, ByVal e As EventArgs) Handles 收款ToolStripMenuItem.Click
 
             Try
 
@@ -188,23 +188,23 @@ Namespace PaymentRecords
 
                 Dim hs As New Expenses.ExpenseReport
 
-                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+                hs = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
 
-                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+                hs = CType(ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(hs.Id), Expenses.ExpenseReport)
 
-                Dim Bool As Boolean = GetEntityId(hs) > 0L
+                Dim Bool As Boolean = hs.Id > 0L
 
                 If Bool Then
                     Dim By As New Vouchers.VoucherEditForm(hs, False)
 
-                    If ShowFormDialog(By) = DialogResult.OK Then
-                        CheckRecordFields(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))), hs)
+                    If By.ShowDialog() = DialogResult.OK Then
+                        CheckRecordFields(BsDataGridView1.CurrentCell.RowIndex, hs)
 
                         ' The status message is written before the confirmation box is shown.
-                        WriteMessage(Globals.AppContext.MessageTarget, Localization.ResourceStrings.GetString(3454), True)
+                        bf.AppContext.mtl.msw(Localization.ResourceStrings.GetString(3454), True)
 
                         Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(14842))
-                        ShowFormDialog(amg)
+                        amg.ShowDialog()
                     End If
                 End If
 
@@ -214,7 +214,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnViewDetails(ByVal d As Object, ByVal e As EventArgs)
+        Private Sub OnViewDetails(ByVal d As Object, ByVal e As EventArgs) Handles 收款记录ToolStripMenuItem.Click
 
             Try
 
@@ -222,15 +222,15 @@ Namespace PaymentRecords
 
                 Dim hs As New Expenses.ExpenseReport
 
-                hs = BuildRecord(GetRowIndex(GetCurrentCell(GetResultsGrid(Me))))
+                hs = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
 
-                hs = CType(LoadEntity(GetEntityId(hs)), Expenses.ExpenseReport)
+                hs = CType(ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(hs.Id), Expenses.ExpenseReport)
 
-                Dim Bool As Boolean = GetEntityId(hs) > 0L
+                Dim Bool As Boolean = hs.Id > 0L
 
                 If Bool Then
                     Dim By As New DataGridForms.DataGridViewerForm(hs, False)
-                    ShowFormDialog(By)
+                    By.ShowDialog()
                 End If
 
             Catch ex As Exception

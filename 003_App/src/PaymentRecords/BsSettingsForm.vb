@@ -4,29 +4,29 @@ Namespace PaymentRecords
 Partial Friend Class BsSettingsForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub RefreshSummary(sender As Object, e As EventArgs)
+    Private Sub RefreshSummary(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim currentDay As DateTime = Today
         Dim startTime As DateTime = New DateTime(currentDay.Year, currentDay.Month, currentDay.Day, 0, 0, 0)
         Dim endTime As DateTime = New DateTime(currentDay.Year, currentDay.Month, currentDay.Day, 23, 59, 59)
         DateTimePicker1.Value = startTime
-        GetSecondDatePicker(Me).Value = startTime
-        GetThirdDatePicker(Me).Value = endTime
-        BsCheckBox1.Checked = CBool(IIf(ReadIniValue(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(14754)) = Localization.ResourceStrings.GetString(3260), True, False))
-        BsCheckBox2.Checked = CBool(IIf(ReadIniValue(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(14776)) = Localization.ResourceStrings.GetString(3260), True, False))
-        BsCheckBox5.Checked = CBool(IIf(ReadIniValue(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(14798)) = Localization.ResourceStrings.GetString(3260), True, False))
-        GetFormState(Me).RunWorkerAsync()
-        GetDesignerInstance(Me).RunWorkerAsync()
+        DateTimePicker2.Value = startTime
+        DateTimePicker3.Value = endTime
+        BsCheckBox1.Checked = CBool(IIf(CyteRo.BSini.GetINI(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(14754)) = Localization.ResourceStrings.GetString(3260), True, False))
+        BsCheckBox2.Checked = CBool(IIf(CyteRo.BSini.GetINI(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(14776)) = Localization.ResourceStrings.GetString(3260), True, False))
+        BsCheckBox5.Checked = CBool(IIf(CyteRo.BSini.GetINI(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(14798)) = Localization.ResourceStrings.GetString(3260), True, False))
+        LoadWorker.RunWorkerAsync()
+        BackgroundWorker1.RunWorkerAsync()
     End Sub
 
-    Private Sub LoadTotal(sender As Object, e As DoWorkEventArgs)
+    Private Sub LoadTotal(sender As Object, e As DoWorkEventArgs) Handles LoadWorker.DoWork
         ' Invoke runs the handler on the UI thread and blocks this worker until it returns, so the
         ' table is handed over before the total is read and before completion fires.
-        Me.Invoke(New EventHandler(AddressOf OnTableRowChanged), New Object() {Persistence.ProjectRepository.LoadTable("")})
+        Me.Invoke(New EventHandler(AddressOf OnDataTableLoaded), New Object() {Persistence.ProjectRepository.LoadTable("")})
         ' This runs on the worker thread; OnLoadCompleted reads it only after DoWork has finished.
-        _totalAmount = ToDecimalAmount(Localization.ResourceStrings.GetString(4286))
+        _totalAmount = ExpenseTracker.ExpenseDataAccess.SumAmountByName(Localization.ResourceStrings.GetString(4286))
     End Sub
 
-    Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles LoadWorker.RunWorkerCompleted
         ' With no rows, the tree is left as it is, but the total is still shown and the nodes are
         ' still expanded.
         If _gridTable.Rows.Count > 0 Then
@@ -38,7 +38,7 @@ Partial Friend Class BsSettingsForm
                 Try
                     For j As Integer = 0 To CInt(_gridTable.Columns.Count) - 1
                         Dim columnName As String = _gridTable.Columns(j).ColumnName
-                        For Each field As Hashtable In ToHashtableArray(record.Rows)
+                        For Each field As Hashtable In ProjectData.ProjectRecord.ToHashtableArray(record.Rows)
                             ' A column matches a field by either of two keys, but the property
                             ' written is always the one named by the second key.
                             If field(Localization.ResourceStrings.GetString(3310)).ToString() = columnName Or field(Localization.ResourceStrings.GetString(3318)).ToString() = columnName Then
@@ -64,14 +64,14 @@ Partial Friend Class BsSettingsForm
             Next
             BuildTree(records)
         End If
-        For Each node As TreeNode In GetNavigationTree(Me).Nodes
+        For Each node As TreeNode In TreeView1.Nodes
             node.ExpandAll()
         Next
         BsTextBox2.Text = _totalAmount.ToString()
         ' The form may have been closed before the load finished.
         If _currentSelection IsNot Nothing Then
             If Not _currentSelection.IsDisposed Then
-                _currentSelection.Refresh()
+                _currentSelection.ForceClose()
             End If
         End If
     End Sub
@@ -120,19 +120,19 @@ Partial Friend Class BsSettingsForm
     ''' This selects the node under the cursor for any mouse button, so menu actions apply to the
     ''' clicked node.
     ''' </summary>
-    Private Sub TreeViewMouseDown(sender As Object, e As MouseEventArgs)
-        Dim hitInfo As TreeViewHitTestInfo = GetNavigationTree(Me).HitTest(e.X, e.Y)
+    Private Sub TreeViewMouseDown(sender As Object, e As MouseEventArgs) Handles TreeView1.MouseDown
+        Dim hitInfo As TreeViewHitTestInfo = TreeView1.HitTest(e.X, e.Y)
         If hitInfo.Node IsNot Nothing Then
-            GetNavigationTree(Me).SelectedNode = hitInfo.Node
+            TreeView1.SelectedNode = hitInfo.Node
         End If
     End Sub
 
-    Private Sub OnTreeSelect(sender As Object, e As EventArgs)
-        SelectNode(GetNavigationTree(Me), Trim(GetSearchTextBox(Me).Text))
+    Private Sub OnTreeSelect(sender As Object, e As EventArgs) Handles BsButton2.Click
+        SelectNode(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 
-    Private Sub OnTreeKeyPress(sender As Object, e As KeyPressEventArgs)
-        SelectNode(GetNavigationTree(Me), Trim(GetSearchTextBox(Me).Text))
+    Private Sub OnTreeKeyPress(sender As Object, e As KeyPressEventArgs) Handles BsTextBox3.BSDownEnter
+        SelectNode(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 End Class
 End Namespace

@@ -111,11 +111,11 @@ Partial Friend Class DashboardForm
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' The current balance and the year totals go to the main form's status bar, not to the
         ' cards.
-        My.Forms.MainForm.SettingsPage.ToolStripStatusLabel1.Text = currentRecord.CurrentBalance.ToString(ResourceStrings.qjg(38868))
-        My.Forms.MainForm.SettingsPage.ToolStripStatusLabel3.Text = yearBalance1.ToString(ResourceStrings.qjg(38868))
-        My.Forms.MainForm.SettingsPage.ToolStripStatusLabel6.Text = yearBalance2.ToString(ResourceStrings.qjg(38868))
-        My.Forms.MainForm.SettingsPage.ToolStripStatusLabel8.Text = yearExpense1.ToString(ResourceStrings.qjg(38868))
-        My.Forms.MainForm.SettingsPage.ToolStripStatusLabel10.Text = yearExpense2.ToString(ResourceStrings.qjg(38868))
+        My.Forms.TabDemoForm.SettingsPage.StatusLabel1.Text = currentRecord.CurrentBalance.ToString(ResourceStrings.qjg(38868))
+        My.Forms.TabDemoForm.SettingsPage.StatusLabel3.Text = yearBalance1.ToString(ResourceStrings.qjg(38868))
+        My.Forms.TabDemoForm.SettingsPage.StatusLabel6.Text = yearBalance2.ToString(ResourceStrings.qjg(38868))
+        My.Forms.TabDemoForm.SettingsPage.StatusLabel8.Text = yearExpense1.ToString(ResourceStrings.qjg(38868))
+        My.Forms.TabDemoForm.SettingsPage.StatusLabel10.Text = yearExpense2.ToString(ResourceStrings.qjg(38868))
 
         ' Each card shows the month total on top, with today's and yesterday's values below.
         BsStatisticalCard1.BSTextTopStrNumber = monthBalance1.ToString(ResourceStrings.qjg(38868))

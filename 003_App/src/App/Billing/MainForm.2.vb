@@ -20,7 +20,7 @@ Partial Friend Class MainForm
     Friend WithEvents DateTimePicker3 As System.Windows.Forms.DateTimePicker
     Friend WithEvents BsCheckBox5 As CyteRo.BRARORIA.CustomCheckBox.BSCheckBox
 
-    Private Sub ApplyDateFilter(sender As Object, e As System.EventArgs)
+    Private Sub ApplyDateFilter(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Dim today As DateTime = DateTime.Now
         Dim dayStart As DateTime = New DateTime(today.Year, today.Month, today.Day, 0, 0, 0)
         ' An end of 23:59:59 takes in the whole day to the second.
@@ -30,20 +30,20 @@ Partial Friend Class MainForm
         DateTimePicker3.Value = dayEnd
         ' A box is checked only when the stored value equals the expected string exactly. Any
         ' other or missing value leaves it unchecked.
-        CheckBox1.Checked = CBool(IIf(ReadIniValue(ResourceStrings.qjg(3222), ResourceStrings.qjg(3238)) = ResourceStrings.qjg(3260), True, False))
-        CheckBox2.Checked = CBool(IIf(ReadIniValue(ResourceStrings.qjg(3222), ResourceStrings.qjg(3266)) = ResourceStrings.qjg(3260), True, False))
-        CheckBox5.Checked = CBool(IIf(ReadIniValue(ResourceStrings.qjg(3222), ResourceStrings.qjg(3288)) = ResourceStrings.qjg(3260), True, False))
-        BackgroundWorker1.RunWorkerAsync()
-        BackgroundWorker2.RunWorkerAsync()
+        BsCheckBox1.Checked = CBool(IIf(CyteRo.BSini.GetINI(ResourceStrings.qjg(3222), ResourceStrings.qjg(3238)) = ResourceStrings.qjg(3260), True, False))
+        BsCheckBox2.Checked = CBool(IIf(CyteRo.BSini.GetINI(ResourceStrings.qjg(3222), ResourceStrings.qjg(3266)) = ResourceStrings.qjg(3260), True, False))
+        BsCheckBox5.Checked = CBool(IIf(CyteRo.BSini.GetINI(ResourceStrings.qjg(3222), ResourceStrings.qjg(3288)) = ResourceStrings.qjg(3260), True, False))
+        _loadWorker.RunWorkerAsync()
+        _recordWorker.RunWorkerAsync()
     End Sub
 
-    Private Sub LoadDataAsync(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub LoadDataAsync(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _loadWorker.DoWork
         ' Invoke blocks this worker until the handler has run on the UI thread.
-        Me.Invoke(New EventHandler(AddressOf HandleTableColumnChanged), New Object() {SqliteDataAccess.GetItemTable("")})
-        _resultAmount = CDec(ResourceStrings.qjg(2650))
+        Me.Invoke(New EventHandler(AddressOf StoreSourceTable), New Object() {SqliteDataAccess.GetItemTable("")})
+        _resultAmount = ExpenseTracker.ExpenseDataAccess.SumAmountByName(ResourceStrings.qjg(2650))
     End Sub
 
-    Private Sub OnLoadCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnLoadCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles _loadWorker.RunWorkerCompleted
         Dim hasRows As Boolean = _sourceTable.Rows.Count > 0
         If hasRows Then
             Dim records As List(Of ProjectRecord) = New List(Of ProjectRecord)()
@@ -55,7 +55,7 @@ Partial Friend Class MainForm
                 Try
                     For columnIndex As Integer = 0 To _sourceTable.Columns.Count - 1
                         Dim columnName As String = CStr(_sourceTable.Columns(columnIndex).ColumnName)
-                        Dim fieldMaps As Hashtable() = CType(record.Rows, Hashtable())
+                        Dim fieldMaps As Hashtable() = record.Rows.ToArray()
                         For Each fieldMap As Hashtable In fieldMaps
                             ' A column matches a field entry under either of two keys. The
                             ' property set is always the one named by the second key.
@@ -90,11 +90,11 @@ Partial Friend Class MainForm
         Next
         ' RunWorkerCompleted runs on the UI thread after DoWork has returned, so the amount set
         ' there is visible here.
-        TextBox2.Text = _resultAmount.ToString()
+        BsTextBox2.Text = _resultAmount.ToString()
         If _currentSelection IsNot Nothing Then
-            ' A disposed selection is skipped because refreshing it would fail.
+            ' A disposed selection is skipped because closing it would fail.
             If Not _currentSelection.IsDisposed Then
-                _currentSelection.Refresh()
+                _currentSelection.ForceClose()
             End If
         End If
     End Sub
@@ -140,7 +140,7 @@ Partial Friend Class MainForm
         Next
     End Sub
 
-    Private Sub OnTreeMouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnTreeMouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseDown
         ' Any mouse button selects the node under the pointer, including a right-click, which does
         ' not move the selection by default.
         Dim hitInfo As TreeViewHitTestInfo = TreeView1.HitTest(e.X, e.Y)
@@ -150,11 +150,11 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnSelectionChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnSelectionChanged(sender As Object, e As System.EventArgs) Handles BsButton2.Click
         PopulateNodes(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 
-    Private Sub OnKeyPressed(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnKeyPressed(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox3.BSDownEnter
         PopulateNodes(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 End Class

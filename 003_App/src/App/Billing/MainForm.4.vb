@@ -16,7 +16,7 @@ Namespace App.Billing
                 Dim lastColumn As Integer = BsDataGridView1.Columns.Count - 1
                 For columnIndex As Integer = 0 To lastColumn
                     Dim columnName As String = BsDataGridView1.Columns(columnIndex).HeaderText
-                    Dim fields As Hashtable() = CType(report.Records, Hashtable())
+                    Dim fields As Hashtable() = report.Records.ToArray()
                     For fieldIndex As Integer = 0 To fields.Length - 1
                         Dim field As Hashtable = fields(fieldIndex)
                         ' A column belongs to a field when its header text equals either of two
@@ -49,15 +49,15 @@ Namespace App.Billing
             Return report
         End Function
 
-        Private Sub OnLoadRecords(sender As Object, e As EventArgs)
+        Private Sub OnLoadRecords(sender As Object, e As EventArgs) Handles _detailsMenuItem.Click
             ' If no cell is current, CurrentCell is Nothing and the handler leaves through the
             ' catch without showing a message.
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
-                ' Only the Id from the grid row is used. The dialog receives whatever LoadRecord
-                ' returns for that Id.
+                ' Only the Id from the grid row is used. The dialog receives whatever
+                ' FindRecordByIdReflective returns for that Id.
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
-                report = CType(LoadRecord(report.Id), ExpenseReport)
+                report = ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(report.Id)
                 ' A dialog opens only for a positive Id; otherwise nothing is shown.
                 If report.Id > 0L Then
                     Dim entryForm As ExpenseEntryForms.ExpenseEntryForm = New ExpenseEntryForms.ExpenseEntryForm(report, False)
@@ -67,16 +67,16 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnPayClick(sender As Object, e As EventArgs)
+        Private Sub OnPayClick(sender As Object, e As EventArgs) Handles _deleteRecordMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
                 If report.Id > 0L Then
-                    Dim confirmBox As MsgBoxGO = New MsgBoxGO(ResourceStrings.qjg(3424), ResourceStrings.qjg(3710) & report.ProjectName & ResourceStrings.qjg(3724))
+                    Dim confirmBox As MsgBoxGO = New MsgBoxGO(ResourceStrings.qjg(3424), ResourceStrings.qjg(3710) & report.XiangMuMingCheng & ResourceStrings.qjg(3724))
                     Dim confirmed As Boolean = confirmBox.ShowDialog() = DialogResult.OK
                     If confirmed Then
-                        ' The grid row is removed only when RecordExists returns True for this Id.
-                        Dim done As Boolean = RecordExists(report.Id)
+                        ' The grid row is removed only when DeleteRecord returns True for this Id.
+                        Dim done As Boolean = ExpenseTracker.ExpenseDataAccess.DeleteRecord(report.Id)
                         If done Then
                             BsDataGridView1.Rows.RemoveAt(BsDataGridView1.CurrentCell.RowIndex)
                             Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3732))
@@ -91,11 +91,11 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnEditClick(sender As Object, e As EventArgs)
+        Private Sub OnEditClick(sender As Object, e As EventArgs) Handles _modifyInfoMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
-                report = CType(LoadRecord(report.Id), ExpenseReport)
+                report = ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(report.Id)
                 If report.Id > 0L Then
                     Dim entryForm As ExpenseEntry.ExpenseEntryForm = New ExpenseEntry.ExpenseEntryForm(report, False)
                     If entryForm.ShowDialog() = DialogResult.OK Then
@@ -109,16 +109,16 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnDeleteClick(sender As Object, e As EventArgs)
+        Private Sub OnDeleteClick(sender As Object, e As EventArgs) Handles _receiptMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
-                report = CType(LoadRecord(report.Id), ExpenseReport)
+                report = ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(report.Id)
                 If report.Id > 0L Then
                     Dim editDialog As h.RecordEditDialog = New h.RecordEditDialog(report, False)
                     If editDialog.ShowDialog() = DialogResult.OK Then
                         CheckFieldValues(BsDataGridView1.CurrentCell.RowIndex, report)
-                        AppendMessage(bf.AppContext.mtl, ResourceStrings.qjg(3454), True)
+                        bf.AppContext.mtl.msw(ResourceStrings.qjg(3454), True)
                         Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3770))
                         okBox.ShowDialog()
                     End If
@@ -127,11 +127,11 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnDetailsClick(sender As Object, e As EventArgs)
+        Private Sub OnDetailsClick(sender As Object, e As EventArgs) Handles _receiptRecordMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
-                report = CType(LoadRecord(report.Id), ExpenseReport)
+                report = ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(report.Id)
                 If report.Id > 0L Then
                     Dim viewer As DataGridForms.DataGridViewerForm = New DataGridForms.DataGridViewerForm(report, False)
                     viewer.ShowDialog()
