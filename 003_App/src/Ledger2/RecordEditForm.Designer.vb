@@ -27,5 +27,107 @@ Partial Class RecordEditForm
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents RichTextBoxEx1 As CyteRo.RichTextBoxEx
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.BsLinePanel1 = New CyteRo.BRARORIA.CustomLinePanel.BSLinePanel()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.BsTextBox3 = New CyteRo.BRARORIA.CustomTextBox.BSTextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.BsTextBox4 = New CyteRo.BRARORIA.CustomTextBox.BSTextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.RichTextBoxEx1 = New CyteRo.RichTextBoxEx()
+        Me.BsLinePanel2 = New CyteRo.BRARORIA.CustomLinePanel.BSLinePanel()
+        Me.BsButton1 = New CyteRo.BRARORIA.CustomButton.BSButton()
+        Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
+        Me.BsLinePanel1.SuspendLayout()
+        Me.BsLinePanel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'BsLinePanel1
+        '
+        Me.BsLinePanel1.Controls.Add(Me.Label3)
+        Me.BsLinePanel1.Controls.Add(Me.BsTextBox3)
+        Me.BsLinePanel1.Controls.Add(Me.Label4)
+        Me.BsLinePanel1.Controls.Add(Me.BsTextBox4)
+        Me.BsLinePanel1.Controls.Add(Me.Label5)
+        Me.BsLinePanel1.Controls.Add(Me.RichTextBoxEx1)
+        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.BsLinePanel1.Name = "BsLinePanel1"
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(12, 16)
+        Me.Label3.Size = New System.Drawing.Size(100, 30)
+        Me.Label3.Text = Global.Localization.ResourceStrings.GetText(4760)
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label3.Name = "Label3"
+        '
+        'BsTextBox3
+        '
+        Me.BsTextBox3.Location = New System.Drawing.Point(118, 16)
+        Me.BsTextBox3.Size = New System.Drawing.Size(280, 30)
+        Me.BsTextBox3.Name = "BsTextBox3"
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(12, 54)
+        Me.Label4.Size = New System.Drawing.Size(100, 30)
+        Me.Label4.Text = Global.Localization.ResourceStrings.GetText(4770)
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label4.Name = "Label4"
+        '
+        'BsTextBox4
+        '
+        Me.BsTextBox4.Location = New System.Drawing.Point(118, 54)
+        Me.BsTextBox4.Size = New System.Drawing.Size(280, 30)
+        Me.BsTextBox4.Name = "BsTextBox4"
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(12, 92)
+        Me.Label5.Size = New System.Drawing.Size(100, 30)
+        Me.Label5.Text = Global.Localization.ResourceStrings.GetText(1816)
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label5.Name = "Label5"
+        '
+        'RichTextBoxEx1
+        '
+        Me.RichTextBoxEx1.Location = New System.Drawing.Point(118, 92)
+        Me.RichTextBoxEx1.Size = New System.Drawing.Size(280, 80)
+        Me.RichTextBoxEx1.Name = "RichTextBoxEx1"
+        '
+        'BsLinePanel2
+        '
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
+        Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.BsLinePanel2.Size = New System.Drawing.Size(420, 52)
+        Me.BsLinePanel2.Name = "BsLinePanel2"
+        '
+        'BsButton1
+        '
+        Me.BsButton1.Location = New System.Drawing.Point(318, 11)
+        Me.BsButton1.Size = New System.Drawing.Size(90, 30)
+        Me.BsButton1.Text = "关闭"
+        Me.BsButton1.Name = "BsButton1"
+        '
+        'RecordEditForm
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(249, Byte), Integer), CType(CType(249, Byte), Integer), CType(CType(249, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(420, 240)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = Global.Localization.ResourceStrings.GetText(4798)
+        Me.Controls.Add(Me.BsLinePanel1)
+        Me.Controls.Add(Me.BsLinePanel2)
+        Me.Name = "RecordEditForm"
+        Me.BsLinePanel1.ResumeLayout(False)
+        Me.BsLinePanel2.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
 End Class
 End Namespace

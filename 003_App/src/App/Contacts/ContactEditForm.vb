@@ -9,16 +9,12 @@ Friend Class ContactEditForm
     Private waiting As Boolean
     Public Sub New(ByRef li As AddressBook.Contact, Optional wai As Boolean = False)
 
-        ' 此调用是设计器所必需的。
-        InitializeComponent()
-
         AddHandler Me.Load, AddressOf 窗体加载时
 
-        ' 本初化 runs while link holds this empty Contact; the caller's record replaces it only
-        ' afterwards.
         link = New AddressBook.Contact
 
-        本初化()
+        ' 此调用是设计器所必需的。
+        InitializeComponent()
 
         link = li
         waiting = wai
