@@ -64,6 +64,7 @@ Partial Class ContactEditForm
         '
         'BsLinePanel1
         '
+        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Controls.Add(Me.Label1)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox1)
         Me.BsLinePanel1.Controls.Add(Me.Label2)
@@ -78,7 +79,6 @@ Partial Class ContactEditForm
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox6)
         Me.BsLinePanel1.Controls.Add(Me.Label7)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox7)
-        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'Label1
@@ -181,10 +181,10 @@ Partial Class ContactEditForm
         '
         'BsLinePanel2
         '
-        Me.BsLinePanel2.Controls.Add(Me.BsButton5)
-        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BsLinePanel2.Size = New System.Drawing.Size(420, 52)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton5)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton5

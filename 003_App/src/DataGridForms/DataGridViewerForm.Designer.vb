@@ -43,8 +43,8 @@ Partial Class DataGridViewerForm
         '
         'BsLinePanel1
         '
-        Me.BsLinePanel1.Controls.Add(Me.BsDataGridView1)
         Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.BsLinePanel1.Controls.Add(Me.BsDataGridView1)
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'BsDataGridView1
@@ -67,9 +67,9 @@ Partial Class DataGridViewerForm
         '
         'BsLinePanel2
         '
-        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BsLinePanel2.Size = New System.Drawing.Size(640, 52)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton1

@@ -45,13 +45,13 @@ Partial Class RecordEditForm
         '
         'BsLinePanel1
         '
+        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Controls.Add(Me.Label3)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox3)
         Me.BsLinePanel1.Controls.Add(Me.Label4)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox4)
         Me.BsLinePanel1.Controls.Add(Me.Label5)
         Me.BsLinePanel1.Controls.Add(Me.RichTextBoxEx1)
-        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'Label3
@@ -98,9 +98,9 @@ Partial Class RecordEditForm
         '
         'BsLinePanel2
         '
-        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BsLinePanel2.Size = New System.Drawing.Size(420, 52)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton1

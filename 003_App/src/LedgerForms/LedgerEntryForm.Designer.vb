@@ -67,6 +67,7 @@ Partial Class LedgerEntryForm
         '
         'BsLinePanel1
         '
+        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Controls.Add(Me.Label2)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox2)
         Me.BsLinePanel1.Controls.Add(Me.Label3)
@@ -83,7 +84,6 @@ Partial Class LedgerEntryForm
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox8)
         Me.BsLinePanel1.Controls.Add(Me.Label10)
         Me.BsLinePanel1.Controls.Add(Me.RichTextBoxEx1)
-        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'Label2
@@ -200,9 +200,9 @@ Partial Class LedgerEntryForm
         '
         'BsLinePanel2
         '
-        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BsLinePanel2.Size = New System.Drawing.Size(420, 52)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton1

@@ -63,6 +63,7 @@ Partial Class RegistrationForm
         '
         'BsLinePanel1
         '
+        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Controls.Add(Me.Label1)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox1)
         Me.BsLinePanel1.Controls.Add(Me.Label2)
@@ -77,7 +78,6 @@ Partial Class RegistrationForm
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox6)
         Me.BsLinePanel1.Controls.Add(Me.Label7)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox7)
-        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'Label1
@@ -180,10 +180,10 @@ Partial Class RegistrationForm
         '
         'BsLinePanel2
         '
-        Me.BsLinePanel2.Controls.Add(Me.BsButton5)
-        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BsLinePanel2.Size = New System.Drawing.Size(420, 52)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton5)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton5

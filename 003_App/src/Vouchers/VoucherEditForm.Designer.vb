@@ -58,6 +58,7 @@ Partial Class VoucherEditForm
         '
         'BsLinePanel1
         '
+        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Controls.Add(Me.Label4)
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox4)
         Me.BsLinePanel1.Controls.Add(Me.Label3)
@@ -70,7 +71,6 @@ Partial Class VoucherEditForm
         Me.BsLinePanel1.Controls.Add(Me.BsTextBox1)
         Me.BsLinePanel1.Controls.Add(Me.Label8)
         Me.BsLinePanel1.Controls.Add(Me.RichTextBoxEx1)
-        Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'Label4
@@ -161,10 +161,10 @@ Partial Class VoucherEditForm
         '
         'BsLinePanel2
         '
-        Me.BsLinePanel2.Controls.Add(Me.BsButton5)
-        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BsLinePanel2.Size = New System.Drawing.Size(420, 52)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton5)
+        Me.BsLinePanel2.Controls.Add(Me.BsButton1)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton5

@@ -98,8 +98,8 @@ Partial Class ExportForm
         '
         'BsLinePanel1
         '
-        Me.BsLinePanel1.Controls.Add(Me.BsDataGridView1)
         Me.BsLinePanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.BsLinePanel1.Controls.Add(Me.BsDataGridView1)
         Me.BsLinePanel1.Name = "BsLinePanel1"
         '
         'BsDataGridView1
@@ -138,13 +138,15 @@ Partial Class ExportForm
         '
         'Panel1
         '
-        Me.Panel1.Controls.Add(Me.GroupBox1)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel1.Size = New System.Drawing.Size(1000, 140)
+        Me.Panel1.Controls.Add(Me.GroupBox1)
         Me.Panel1.Name = "Panel1"
         '
         'GroupBox1
         '
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GroupBox1.Size = New System.Drawing.Size(1000, 140)
         Me.GroupBox1.Controls.Add(Me.DateTimePicker1)
         Me.GroupBox1.Controls.Add(Me.Label2)
         Me.GroupBox1.Controls.Add(Me.DateTimePicker2)
@@ -158,7 +160,6 @@ Partial Class ExportForm
         Me.GroupBox1.Controls.Add(Me.BsTextBox9)
         Me.GroupBox1.Controls.Add(Me.BsCheckBox1)
         Me.GroupBox1.Controls.Add(Me.BsLinePanel3)
-        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GroupBox1.Name = "GroupBox1"
         '
         'DateTimePicker1
@@ -253,11 +254,11 @@ Partial Class ExportForm
         '
         'BsLinePanel3
         '
-        Me.BsLinePanel3.Controls.Add(Me.BsButton1)
-        Me.BsLinePanel3.Controls.Add(Me.BsButton2)
         Me.BsLinePanel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BsLinePanel3.Location = New System.Drawing.Point(790, 20)
         Me.BsLinePanel3.Size = New System.Drawing.Size(200, 40)
+        Me.BsLinePanel3.Controls.Add(Me.BsButton1)
+        Me.BsLinePanel3.Controls.Add(Me.BsButton2)
         Me.BsLinePanel3.Name = "BsLinePanel3"
         '
         'BsButton1
@@ -276,12 +277,12 @@ Partial Class ExportForm
         '
         'BsLinePanel2
         '
+        Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.BsLinePanel2.Size = New System.Drawing.Size(1000, 52)
         Me.BsLinePanel2.Controls.Add(Me.BsButton6)
         Me.BsLinePanel2.Controls.Add(Me.BsButton3)
         Me.BsLinePanel2.Controls.Add(Me.BsButton4)
         Me.BsLinePanel2.Controls.Add(Me.BsButton7)
-        Me.BsLinePanel2.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.BsLinePanel2.Size = New System.Drawing.Size(1000, 52)
         Me.BsLinePanel2.Name = "BsLinePanel2"
         '
         'BsButton6
