@@ -127,4 +127,57 @@ Public Class RecordListsTests
             Assert.Equal(0, f.BsDataGridView1.Rows.Count)
         End Using
     End Sub
+    ''' <summary>
+    ''' The jobs on a grid row (view, receipts, edit, delete) first read the row into a record, whose
+    ''' constructor stamps its dates through the hidden pattern qjg(1838); the form's own Try ends
+    ''' them there, with no dialog and the row still listed. Adding a contact builds one outside a Try.
+    ''' </summary>
+    <Fact>
+    Public Sub RowJobs_StopAtTheRecordTheyRead_OpeningNothingAndKeepingTheRow()
+        Dim export As New App.Export.ExportForm(), payment As New PaymentLedger.PaymentRecordForm(), contacts As New App.Grid.GridForm()
+        Dim jobs As New List(Of (Form, ToolStripMenuItem)) From {
+            (export, export.查看ToolStripMenuItem), (export, export.删除ToolStripMenuItem),
+            (payment, payment.查看ToolStripMenuItem), (payment, payment.收付款记录ToolStripMenuItem), (payment, payment.删除ToolStripMenuItem),
+            (contacts, contacts.查看ToolStripMenuItem), (contacts, contacts.修改ToolStripMenuItem), (contacts, contacts.删除ToolStripMenuItem)}
+        For Each f In New Form() {export, payment, contacts}
+            FormDriver.ShowAndLoad(f)
+            FormDriver.Part(Of CyteRo.BRARORIA.CustomDataGridView.BSDataGridView)(f, "BsDataGridView1").BSAddSetData(Rows({"ID", "A"}, {"1", "a"}))
+        Next
+        For Each job In jobs
+            Dim grid = FormDriver.Part(Of DataGridView)(job.Item1, "BsDataGridView1")
+            grid.CurrentCell = grid.Rows(0).Cells(2)
+            Assert.Empty(FormDriver.DialogsOpenedBy(Sub() job.Item2.PerformClick()))
+            Assert.Equal(1, grid.Rows.Count)
+        Next
+        Dim ex = Assert.Throws(Of InvalidCastException)(Sub() contacts.新增ToolStripMenuItem.PerformClick())
+        Assert.Contains("AddressBook.Contact..ctor", ex.StackTrace)
+        For Each f In New Form() {export, payment, contacts}
+            f.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The viewers and dialogs hold a record of their own from the start, so creating one stops at
+    ''' that record's hidden date pattern before the dialog can show (their openers catch it).
+    ''' </summary>
+    <Fact>
+    Public Sub Dialogs_StopAtTheirOwnRecordWhenCreated()
+        Dim report As Expenses.ExpenseReport = Nothing, receipt As App.Receipts.Receipt = Nothing
+        Dim entry As App.Accounting.LedgerRecord = Nothing, person As AddressBook.Contact = Nothing
+        Dim opens As New List(Of (Func(Of Form), String)) From {
+            (Function() New ExpenseEntry.ExpenseEntryForm(report), "Expenses.ExpenseReport"),
+            (Function() New ExpenseEntryForms.ExpenseEntryForm(report), "Expenses.ExpenseReport"),
+            (Function() New Vouchers.VoucherEditForm(report), "Expenses.ExpenseReport"),
+            (Function() New h.RecordEditDialog(report), "Expenses.ExpenseReport"),
+            (Function() New DataGridForms.DataGridViewerForm(report), "Expenses.ExpenseReport"),
+            (Function() New Ledger2.RecordEditForm(receipt), "App.Receipts.Receipt"),
+            (Function() New LedgerForms.LedgerEntryForm(entry), "App.Accounting.LedgerRecord"),
+            (Function() New App.Contacts.ContactEditForm(person), "AddressBook.Contact"),
+            (Function() New ContactForms.ContactEditForm(person), "AddressBook.Contact"),
+            (Function() New Registration.RegistrationForm(person), "AddressBook.Contact")}
+        For Each open In opens
+            Dim ex = Assert.Throws(Of InvalidCastException)(Function() open.Item1())
+            Assert.Contains(open.Item2 & "..ctor", ex.StackTrace)
+        Next
+    End Sub
 End Class
