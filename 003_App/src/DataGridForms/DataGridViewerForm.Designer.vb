@@ -50,7 +50,7 @@ Partial Class DataGridViewerForm
         'BsDataGridView1
         '
         Me.BsDataGridView1.BSTableStyle = CyteRo.BRARORIA.CustomDataGridView.BSDataGridView.TableStyle.Ddefault
-        Me.BsDataGridView1.BSShowCheck = True
+        Me.BsDataGridView1.BSShowCheck = False
         Me.BsDataGridView1.BSShowNumber = True
         Me.BsDataGridView1.ContextMenuStrip = Me.ContextMenuStrip1
         Me.BsDataGridView1.Dock = System.Windows.Forms.DockStyle.Fill
