@@ -5,12 +5,24 @@ Namespace Bookkeeping
         Public ItemManager As Object
 
         ' The toolbar's art is not in the first commit: blank placeholders.
-        Private Function GetCoreItemH() As Image : Return New Bitmap(24, 24) : End Function
-        Private Function GetCoreItemC() As Image : Return New Bitmap(24, 24) : End Function
-        Private Function GetCoreItemR() As Image : Return New Bitmap(24, 24) : End Function
-        Private Function GetCoreItemQ() As Image : Return New Bitmap(24, 24) : End Function
-        Private Function GetCoreItemJ() As Image : Return New Bitmap(24, 24) : End Function
-        Private Function GetCoreItemI() As Image : Return New Bitmap(24, 24) : End Function
+        Private Function GetCoreItemH() As Image
+            Return New Bitmap(24, 24)
+        End Function
+        Private Function GetCoreItemC() As Image
+            Return New Bitmap(24, 24)
+        End Function
+        Private Function GetCoreItemR() As Image
+            Return New Bitmap(24, 24)
+        End Function
+        Private Function GetCoreItemQ() As Image
+            Return New Bitmap(24, 24)
+        End Function
+        Private Function GetCoreItemJ() As Image
+            Return New Bitmap(24, 24)
+        End Function
+        Private Function GetCoreItemI() As Image
+            Return New Bitmap(24, 24)
+        End Function
 
         Private Sub ShowEntryDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles CashExpenseEntryMenu.Click, ToolStripButton5.Click
             Dim form As Ledger3.LedgerForm = New Ledger3.LedgerForm()
