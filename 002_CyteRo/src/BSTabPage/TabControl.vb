@@ -3,8 +3,8 @@ Imports System.Drawing.Drawing2D
 Namespace BSTabPage
 ''' <summary>
 ''' A tab control whose pages are Forms. A strip of TabHeight pixels (0 hides it) holds one tab a
-''' page, an optional close button on each tab and, at the right end, the buttons that close the
-''' current page and list all pages. The "Disabled" colours are those of the tabs in the back.
+''' page, an optional close button on each tab and, at the right end, a button that closes the
+''' current page. The "Disabled" colours are those of the tabs in the back.
 ''' </summary>
 Public Class TabControl
 	Inherits Control
@@ -155,17 +155,8 @@ Public Class TabControl
 	Public Property ControlButtonBackLowColor As Color = Color.Gainsboro
 	Public Property ControlButtonBorderColor As Color = Color.Gray
 	Public Property ControlButtonForeColor As Color = Color.Black
-	''' <summary>
-	''' Draws the list of pages that the drop button opens; Nothing keeps the default look.
-	''' </summary>
 	Public Property MenuRenderer As ToolStripRenderer
-	''' <summary>
-	''' Ctrl+W and Ctrl+F4 close the current page.
-	''' </summary>
 	Public Property KeyCloseEnabled As Boolean
-	''' <summary>
-	''' Ctrl+Tab and Ctrl+Shift+Tab bring the next and the previous page forward.
-	''' </summary>
 	Public Property KeyTabEnabled As Boolean
 
 	Friend Sub RemovePage(ByVal page As TabPage)
@@ -179,18 +170,6 @@ Public Class TabControl
 		page.Dispose()
 		Invalidate()
 	End Sub
-
-	Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-		If KeyCloseEnabled AndAlso mSelected IsNot Nothing AndAlso (keyData = (Keys.Control Or Keys.W) OrElse keyData = (Keys.Control Or Keys.F4)) Then
-			mSelected.Form.Close()
-			Return True
-		End If
-		If KeyTabEnabled AndAlso (keyData = (Keys.Control Or Keys.Tab) OrElse keyData = (Keys.Control Or Keys.Shift Or Keys.Tab)) Then
-			If (keyData And Keys.Shift) = Keys.Shift Then mPages.SelectPreviousTab() Else mPages.SelectNextTab()
-			Return True
-		End If
-		Return MyBase.ProcessCmdKey(msg, keyData)
-	End Function
 
 #Region "Strip layout"
 	Private Function TabRect(ByVal index As Integer) As Rectangle
@@ -213,15 +192,12 @@ Public Class TabControl
 		Return New Rectangle(tab.Right - TabCloseButtonSize.Width - 6, tab.Y + (tab.Height - TabCloseButtonSize.Height) \ 2, TabCloseButtonSize.Width, TabCloseButtonSize.Height)
 	End Function
 
-	' 0 is the close button at the right end of the strip, 1 the drop button left of it.
+	' slot 0 is the close button at the right end of the strip.
 	Private Function ControlButtonRect(ByVal slot As Integer) As Rectangle
 		Dim side As Integer = Math.Max(8, mTabHeight - 8)
 		Return New Rectangle(Me.Width - (side + 4) * (slot + 1), (mTabHeight - side) \ 2, side, side)
 	End Function
 
-	Private Function DropSlot() As Integer
-		Return If(CloseButtonVisible, 1, 0)
-	End Function
 #End Region
 
 #Region "Mouse"
@@ -230,10 +206,6 @@ Public Class TabControl
 		If e.Button <> MouseButtons.Left OrElse e.Y >= mTabHeight Then Return
 		If CloseButtonVisible AndAlso ControlButtonRect(0).Contains(e.Location) Then
 			If mSelected IsNot Nothing Then mSelected.Form.Close()
-			Return
-		End If
-		If DropButtonVisible AndAlso ControlButtonRect(DropSlot()).Contains(e.Location) Then
-			ShowPageMenu()
 			Return
 		End If
 		For i As Integer = 0 To mPages.Count - 1
@@ -263,20 +235,6 @@ Public Class TabControl
 		End If
 	End Sub
 
-	Private Sub ShowPageMenu()
-		Dim menu As New ContextMenuStrip()
-		If MenuRenderer IsNot Nothing Then menu.Renderer = MenuRenderer
-		For Each p As TabPage In mPages
-			Dim page As TabPage = p
-			Dim item As New ToolStripMenuItem(page.Text)
-			item.Checked = page Is mSelected
-			AddHandler item.Click, Sub() mPages.SetToTabPackShow(page)
-			menu.Items.Add(item)
-		Next
-		AddHandler menu.Closed, Sub() Me.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))
-		Dim r As Rectangle = ControlButtonRect(DropSlot())
-		menu.Show(Me, New Point(r.Left, r.Bottom))
-	End Sub
 #End Region
 
 #Region "Painting"
@@ -300,7 +258,6 @@ Public Class TabControl
 		Next
 		If mSelected IsNot Nothing Then PaintTab(g, mPages.IndexOf(mSelected))
 		If CloseButtonVisible Then PaintControlButton(g, ControlButtonRect(0), "×")
-		If DropButtonVisible Then PaintControlButton(g, ControlButtonRect(DropSlot()), "▼")
 	End Sub
 
 	Private Sub PaintTab(ByVal g As Graphics, ByVal index As Integer)
