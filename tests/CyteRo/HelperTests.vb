@@ -35,6 +35,16 @@ Public Class HelperTests
     End Sub
 
     <Fact>
+    Public Sub BSCSyntax_KeepsChineseText()
+        Using box As New RichTextBox With {.Text = "Dim s = ""Hello 你好"" ' 中文注释"}
+            Call New BSCodeSyntax.BSCSyntax().HighLightRichEdit(box)
+            Assert.Equal("Dim s = ""Hello 你好"" ' 中文注释", box.Text.TrimEnd())
+            box.Select(box.Text.IndexOf("中文"), 4)
+            Assert.Equal(Color.FromArgb(-13726889).ToArgb(), box.SelectionColor.ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BSMusic_PlaysBothSounds()
         Assert.True(BSMusic.Trueduang())
         Assert.True(BSMusic.Errorduang())
