@@ -1,8 +1,8 @@
 ' Stand-in for Microsoft.Office.Interop.Excel, Excel's COM object model. Excel is a host program that
 ' is not here, so this assembly holds, under the same names, only the types and members that
 ' 001_AlneZoRenroDex/src/OfficeExcelHelper.vb calls, and hands their work on to NPOI: a workbook
-' opened, filled and saved through it is a real .xls/.xlsx file. Nothing is shown on screen, and
-' charts are not drawn: the chart objects only keep the values given to them.
+' opened, filled and saved through it is a real .xls/.xlsx file, saved with its formulas' results as
+' Excel saves them. Nothing is shown on screen, and chart calls have no effect.
 Imports System.IO
 Imports NPOI.SS.UserModel
 Imports NPOI.SS.Util
@@ -85,6 +85,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Public Sub SaveCopyAs(fileName As String)
+            book.GetCreationHelper().CreateFormulaEvaluator().EvaluateAll()
             Using stream As New MemoryStream
                 book.Write(stream, True)
                 File.WriteAllBytes(fileName, stream.ToArray())
@@ -440,7 +441,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
     End Class
 
-    ''' <summary>The sheet's charts. They are not drawn here; each only keeps what is set on it.</summary>
+    ''' <summary>The sheet's charts. They are not drawn here, and what is set on them has no effect.</summary>
     Public Class ChartObjects
         Public Function Item(index As Integer) As ChartObject
             Return New ChartObject

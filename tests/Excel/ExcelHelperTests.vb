@@ -172,6 +172,7 @@ Public Class ExcelHelperTests
         Assert.Equal("@", sheet.GetRow(2).GetCell(0).CellStyle.GetDataFormatString())
         Assert.Equal({5.0, 6.0}, {sheet.GetRow(3).GetCell(0).NumericCellValue, sheet.GetRow(3).GetCell(1).NumericCellValue})
         Assert.Equal("SUM(A4:B4)", sheet.GetRow(5).GetCell(0).CellFormula)
+        Assert.Equal(11.0, sheet.GetRow(5).GetCell(0).NumericCellValue)
         Assert.Equal("A1:B1", sheet.GetMergedRegion(0).FormatAsString())
         Assert.Equal(BorderStyle.Double, sheet.GetRow(3).GetCell(1).CellStyle.BorderBottom)
     End Sub
