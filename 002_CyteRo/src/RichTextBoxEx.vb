@@ -19,9 +19,7 @@ Public Class RichTextBoxEx
                     Case ControlChars.Lf : sb.Append("\par ")
                     Case ControlChars.Tab : sb.Append("\tab ")
                     Case ControlChars.Cr
-                    Case Else
-                        ' \u takes a signed 16-bit number.
-                        If AscW(c) > 127 Then sb.Append("\u").Append(CShort(AscW(c) - If(AscW(c) > 32767, 65536, 0))).Append("?"c) Else sb.Append(c)
+                    Case Else : sb.Append(RtfChar(c))
                 End Select
             Next
             Return sb.Append("}").ToString()
@@ -30,4 +28,9 @@ Public Class RichTextBoxEx
             MyBase.Rtf = value
         End Set
     End Property
+
+    ''' <summary>A character above 127 as \uN? (\u takes a signed 16-bit number); any other as itself.</summary>
+    Friend Shared Function RtfChar(c As Char) As String
+        Return If(AscW(c) > 127, "\u" & CShort(AscW(c) - If(AscW(c) > 32767, 65536, 0)) & "?", CStr(c))
+    End Function
 End Class

@@ -377,10 +377,10 @@ Public Class BSCSyntax
 
         Erase arr
         ' The closing brace ends the group opened by HEAD_FIRST. Each character above 127 is
-        ' written as \uN? (N a signed 16-bit number), so the box reads it back unchanged.
+        ' written as \uN?, so the box reads it back unchanged.
         Dim sRtf As New System.Text.StringBuilder
         For Each c As Char In m_oString.toString1 & "}"
-            If AscW(c) > 127 Then sRtf.Append("\u").Append(CShort(AscW(c) - If(AscW(c) > 32767, 65536, 0))).Append("?"c) Else sRtf.Append(c)
+            sRtf.Append(RichTextBoxEx.RtfChar(c))
         Next
         ctrl.Rtf = sRtf.ToString()
         ' The builder is reused by later calls, so it must be emptied here.
