@@ -63,15 +63,14 @@ Public Class NPOIExcelHelper
 
     Public Shared Function LoadingExcelFielToDataTable(ByVal lofile As String, ByRef dt As DataTable, ByRef errstr As String) As Boolean
         Dim srModel_Type As String = lofile
-        Dim modelExt As String = Path.GetExtension(lofile)
+        Dim modelExt As String = LCase(Path.GetExtension(lofile))
         Try
 
             Dim sExcelFile As String = Guid.NewGuid.ToString
             Dim sExcelPath As String = lofile
 
             srModel_Type = sExcelPath
-            ' The extension test is case-sensitive, so ".XLSX" or ".XLS" goes to the
-            ' invalid-file branch.
+            ' The extension test ignores case, so ".XLSX" or ".XLS" is accepted as well.
             If modelExt = ".xlsx" Then
                 Try
 
@@ -177,7 +176,7 @@ Public Class NPOIExcelHelper
     Public Shared Function OutExcelToFile(dt As System.Data.DataTable, fileName As String, ByRef errstr As String) As Boolean
 
 
-        Dim modelExt As String = Path.GetExtension(fileName)
+        Dim modelExt As String = LCase(Path.GetExtension(fileName))
         If modelExt = ".xlsx" Then
             Try
                 Dim mWorkBook As New XSSFWorkbook
@@ -380,11 +379,13 @@ Public Class NPOIExcelHelper
         ' FileMode.Create replaces any existing file of that name.
         Dim fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
         Dim data As Byte() = ms.ToArray
-        fs.Write(data, 0, data.Length)
-        fs.Flush()
-
-        fs.Close()
-        fs.Dispose()
+        Try
+            fs.Write(data, 0, data.Length)
+            fs.Flush()
+        Finally
+            fs.Close()
+            fs.Dispose()
+        End Try
 
 
         data = Nothing
