@@ -38,7 +38,7 @@ Friend Structure NCCALCSIZE_PARAMS
 	Public rectProposed As RECT
 	Public rectBeforeMove As RECT
 	Public rectClientBeforeMove As RECT
-	Public lpPos As WINDOWPOS
+	Public lpPos As IntPtr
 End Structure
 Friend Structure WINDOWPOS
 	Public hwnd As IntPtr
