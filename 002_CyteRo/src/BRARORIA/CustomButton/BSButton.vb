@@ -92,7 +92,9 @@ Public Class BSButton
         ' is disposed first.
         If Region IsNot Nothing Then Region.Dispose()
         ' The region clips both drawing and mouse hit-testing to the rounded outline.
-        Region = New Region(rp.ToGraphicsBezierPath())
+        Using path As GraphicsPath = rp.ToGraphicsBezierPath()
+            Region = New Region(path)
+        End Using
 
     End Sub
 #End Region
@@ -122,7 +124,7 @@ Public Class BSButton
                     mTime2.Start()
                 End If
             Else
-                If mRotateColor Then
+                If mRotateColor OrElse mTime2.Enabled Then
 
                     mTime2.Stop()
                     ' Resetting to 0 puts the other states back at the base gradient angle, since
@@ -714,7 +716,6 @@ Public Class BSButton
         If e.KeyCode = Keys.Space Then
             BSmControlState = EnumControlState.Default
             Invalidate()
-            OnClick(e)
         End If
     End Sub
 
@@ -741,6 +742,14 @@ Public Class BSButton
         MyBase.OnCreateControl()
         ' Rebuilds once the control is created, with its final size.
         ResetRegion()
+    End Sub
+
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            mTime.Dispose()
+            mTime2.Dispose()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
 #End Region
@@ -825,7 +834,7 @@ Public Class BSButton
                 Exit Select
             Case TextImageRelation.TextAboveImage
                 imageRect = New Rectangle(CInt((Width - mImageSize.Width) / 2), Height - mImageSize.Height - mMargin, mImageSize.Width, mImageSize.Height)
-                textRect = New Rectangle(mMargin, mMargin, Width - (mMargin * 2), Height - imageRect.Y - mMargin)
+                textRect = New Rectangle(mMargin, mMargin, Width - (mMargin * 2), imageRect.Y - mMargin)
                 Exit Select
             Case TextImageRelation.TextBeforeImage
                 ' Mirror of the case above: text starts at 20 and the icon sits at (110 + 70) / 2
@@ -857,11 +866,10 @@ Public Class BSButton
             imageRect.Offset(0, CInt(-(BSminHight / 2) + 2))
             textRect.Offset(0, CInt(-(BSminHight / 2) + 2))
         End If
-        ' The source rectangle takes the top-left BSImageSize pixels of Image, so a larger image
-        ' is cropped, not scaled.
+        ' The whole image is drawn, scaled to BSImageSize.
         If Image IsNot Nothing Then
             '绘制图标
-            g.DrawImage(Image, imageRect, 0, 0, mImageSize.Width, mImageSize.Height, GraphicsUnit.Pixel)
+            g.DrawImage(Image, imageRect)
         End If
         'Text
         Dim tColor As Color = If(Enabled, ForeColor, mTJinYongColor)
