@@ -273,9 +273,7 @@ Namespace BRARORIA.CustomDataGridView
         ''' <remarks></remarks>
         Public Sub BSAllSelect()
             If Me.BSShowCheck = False Then Exit Sub
-            ' The row count goes through Int16, so more than 32,767 rows makes Convert throw
-            ' before any box is changed.
-            Dim maxNo As Integer = Convert.ToInt16(Me.Rows.Count.ToString())
+            Dim maxNo As Integer = Convert.ToInt32(Me.Rows.Count.ToString())
             For i As Integer = 0 To maxNo - 1 Step 1
                 ' Needs the cb_check column, which exists only when BSShowCheck was True at the
                 ' last BSAddSetData.
@@ -295,14 +293,13 @@ Namespace BRARORIA.CustomDataGridView
         ''' <remarks></remarks>
         Public Sub BSReverseSelect()
             If Me.BSShowCheck = False Then Exit Sub
-            ' The same Int16 limit of 32,767 rows applies here.
-            Dim maxNo As Integer = Convert.ToInt16(Me.Rows.Count.ToString())
+            Dim maxNo As Integer = Convert.ToInt32(Me.Rows.Count.ToString())
             For i As Integer = 0 To maxNo - 1 Step 1
                 Dim checkBoxSelect As DataGridViewCheckBoxCell = Me.Rows(i).Cells("cb_check")
                 Dim ischeck As Boolean = Convert.ToBoolean(checkBoxSelect.Value)
                 ' Each row is flipped on its own, so a mix of checked and unchecked rows stays a
                 ' mix, only inverted.
-                checkBoxSelect.Value = Not checkBoxSelect.Value
+                checkBoxSelect.Value = Not ischeck
             Next
         End Sub
 
@@ -315,6 +312,7 @@ Namespace BRARORIA.CustomDataGridView
             ' The grid is disabled for the whole loop so the user cannot change checkboxes or rows
             ' while handlers run, and DoEvents lets the form repaint between events.
             Me.Enabled = False
+            Try
             Dim maxNo As Integer = Convert.ToInt32(Me.Rows.Count.ToString())
 
             ' Rows are walked from the bottom up so that a handler calling BSDeleteIDOK removes
@@ -330,7 +328,9 @@ Namespace BRARORIA.CustomDataGridView
             Next
             ' Raised once after the loop, even when no row was checked.
             RaiseEvent BSDeleteOK()
-            Me.Enabled = True
+            Finally
+                Me.Enabled = True
+            End Try
 
         End Sub
 
@@ -458,7 +458,7 @@ Namespace BRARORIA.CustomDataGridView
                 ' compares against screen rectangles.
                 Dim rowindex As Integer = GetRowFromPoint(e.X, e.Y)
 
-                If rowindex < 0 Then
+                If rowindex < 0 OrElse Me.DataSource IsNot Nothing Then
                     Return
                 End If
 
