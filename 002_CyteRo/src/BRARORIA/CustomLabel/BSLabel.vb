@@ -149,7 +149,9 @@ Namespace BRARORIA.CustomLabel
             If Me.Region IsNot Nothing Then                                                   '兴趣区域不为空的话，必须先手动释放，将资源还给OS
                 Me.Region.Dispose()
             End If
-            Me.Region = New Region(roundrect.ToGraphicsBezierPath())
+            Using path As System.Drawing.Drawing2D.GraphicsPath = roundrect.ToGraphicsBezierPath()
+                Me.Region = New Region(path)
+            End Using
         End Sub
 #Region "BS属性定义"
         <Description("是否进行渐变颜色旋转")> _
@@ -176,7 +178,7 @@ Namespace BRARORIA.CustomLabel
                 If (mControlState = EnumControlState.HeightLight) Then
                     If mRotateColor = True Then mTime2.Start()
                 Else
-                    If mRotateColor = True Then
+                    If mTime2.Enabled Then
                         mTime2.Stop()
                         mAngleValue = 0.0F
                     End If
@@ -801,6 +803,14 @@ Namespace BRARORIA.CustomLabel
             ResetRegion()
         End Sub
 
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then
+                mTime.Dispose()
+                mTime2.Dispose()
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
         <Description("Label样式")> _
         <Category("custom")> _
         Public Property BSLabelStyle As BSStylePresets
@@ -883,10 +893,10 @@ Namespace BRARORIA.CustomLabel
                         Exit Select
                     Case TextImageRelation.TextAboveImage
                         ' The icon sits one margin above the bottom: Y = 40 - 16 - 4 = 20. The
-                        ' text height is 40 - 20 - 4 = 16.
+                        ' text height is 20 - 4 = 16, which ends it at the icon's top.
                         imageRect = New Rectangle(CInt((Width - mImageSize.Width) / 2), Height - mImageSize.Height - mMargin,
                             mImageSize.Width, mImageSize.Height)
-                        textRect = New Rectangle(mMargin, mMargin, Width - mMargin * 2, Height - imageRect.Y - mMargin)
+                        textRect = New Rectangle(mMargin, mMargin, Width - mMargin * 2, imageRect.Y - mMargin)
                         Exit Select
                     Case TextImageRelation.TextBeforeImage
                         ' The icon ends where the block ends. With the numbers above it sits at
@@ -930,10 +940,8 @@ Namespace BRARORIA.CustomLabel
             End If
 
             If Me.Image IsNot Nothing Then
-                ' The source rectangle is the top-left mImageSize pixels of the image, so a larger
-                ' bitmap is cropped to that corner rather than scaled down; with the default 16x16
-                ' only that corner of a 32x32 icon is shown.
-                g.DrawImage(Me.Image, imageRect, 0, 0, mImageSize.Width, mImageSize.Height, GraphicsUnit.Pixel)
+                ' The whole image is drawn, scaled to BSImageSize.
+                g.DrawImage(Me.Image, imageRect)
                 Dim textColor = If(Me.Enabled, Me.ForeColor, mTJinYongColor)
                 ' The ForeColor start value is kept only for states outside these three; otherwise
                 ' the per-state colour or the disabled colour wins.
