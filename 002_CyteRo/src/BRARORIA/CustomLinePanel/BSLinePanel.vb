@@ -18,6 +18,10 @@ Namespace BRARORIA.CustomLinePanel
             AddHandler mTime.Tick, AddressOf BeginTime
         End Sub
         Private mTime As New Timer
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then mTime.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
         Private Sub BeginTime()
             mDottedOff += 1
             ' With the 100 ms interval, the dash offset runs 0 to 29 and repeats every 3 seconds.
@@ -29,6 +33,10 @@ Namespace BRARORIA.CustomLinePanel
             Dim cx = e.Control
             AddHandler cx.MouseLeave, AddressOf SubControlLeave
             MyBase.OnControlAdded(e)
+        End Sub
+        Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
+            RemoveHandler e.Control.MouseLeave, AddressOf SubControlLeave
+            MyBase.OnControlRemoved(e)
         End Sub
 
         Public Sub SubControlLeave(sender As Object, e As EventArgs)
@@ -49,7 +57,9 @@ Namespace BRARORIA.CustomLinePanel
             ' The old region is disposed before a new one replaces it, so repeated paints do not
             ' pile up regions.
             If Region IsNot Nothing Then Region.Dispose()
-            Region = New Region(roundRect.ToGraphicsBezierPath())
+            Using path = roundRect.ToGraphicsBezierPath()
+                Region = New Region(path)
+            End Using
         End Sub
         ''' <summary>
         ''' 外框线条默认颜色
@@ -156,12 +166,12 @@ Namespace BRARORIA.CustomLinePanel
 
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            MyBase.OnPaint(e)
             MyBase.OnPaintBackground(e)
             ' The clip region is rebuilt on every paint so it follows size and radius changes,
             ' since those setters only invalidate.
             ResetRegion()
             DrawBackGround(e.Graphics)
+            MyBase.OnPaint(e)
         End Sub
         Private Sub DrawBackGround(ByVal g As Graphics)
 
