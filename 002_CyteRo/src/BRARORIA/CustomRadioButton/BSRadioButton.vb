@@ -216,8 +216,8 @@ Namespace BRARORIA.CustomRadioButton
             End Get
             Set(ByVal value As Integer)
                 ' Each radius is clamped on its own and nothing keeps MinRadius below MaxRadius. A
-                ' larger MinRadius makes the X offset negative, so the inner circle reaches past
-                ' the outer one.
+                ' larger MinRadius is kept as set but painted no larger than MaxRadius, so the
+                ' inner circle stays within the outer one.
                 _MinRadius = If(value < 1, 1, value)
                 Invalidate()
             End Set
@@ -285,7 +285,8 @@ Namespace BRARORIA.CustomRadioButton
             Dim outerArea As Rectangle = New Rectangle(_Margin, h / 2 - _MaxRadius, _MaxRadius * 2, _MaxRadius * 2)
             ' The inner circle is filled with BSBoxBackColor and outlined even when unchecked;
             ' Checked only recolours it.
-            Dim innerArea As Rectangle = New Rectangle(_Margin + (_MaxRadius - _MinRadius), h / 2 - _MinRadius, _MinRadius * 2, _MinRadius * 2)
+            Dim innerRadius As Integer = Math.Min(_MinRadius, _MaxRadius)
+            Dim innerArea As Rectangle = New Rectangle(_Margin + (_MaxRadius - innerRadius), h / 2 - innerRadius, innerRadius * 2, innerRadius * 2)
 
             Dim textSize As Size = g.MeasureString(Text, Font).ToSize
             Dim tr As Rectangle = New Rectangle
