@@ -361,7 +361,7 @@ Namespace BRARORIA.CustomTextBox
         <Category("BSCG")>
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)>
         <Description("圆角的半径值")>
-        <DefaultValue(1)>
+        <DefaultValue(0)>
         Public Property BSCornerRadius As Integer
             Set(ByVal value As Integer)
                 _CornerRadius = value
@@ -659,6 +659,11 @@ Namespace BRARORIA.CustomTextBox
             AddHandler TextBox.KeyPress, AddressOf _DownEnter
             Me.Controls.Add(TextBox)
         End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then mTime.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
 #End Region
         Public Sub SubControlTextChanged(ByVal sender As Object, ByVal e As EventArgs)
             ' Raises this control's TextChanged, the default event, for edits made in the inner
@@ -669,6 +674,7 @@ Namespace BRARORIA.CustomTextBox
             ' this control.
             If BSRegexOnfoo And TextBox.Text <> "" And BSGoRegex() = True Then
                 mTooltip.RemoveAll()
+                mTooltip.ToolTipTitle = BSRegexTxtTooltipTitle
                 mTooltip.SetToolTip(TextBox, BSRegexTxtTooltip)
                 mTooltip.SetToolTip(Me, BSRegexTxtTooltip)
                 Invalidate()
@@ -853,7 +859,9 @@ Namespace BRARORIA.CustomTextBox
                 If Region IsNot Nothing Then
                     Region.Dispose()
                 End If
-                Region = New Drawing.Region(rectP.ToGraphicsBezierPath)
+                Using path As GraphicsPath = rectP.ToGraphicsBezierPath
+                    Region = New Drawing.Region(path)
+                End Using
             End If
         End Sub
 
