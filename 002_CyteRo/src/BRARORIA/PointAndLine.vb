@@ -87,9 +87,9 @@ Class PointAndLine
     Return mRectangle.Contains(p1)
   End Function
   Public Shared Function GetPointIsInRectangle(ByVal p1 As PointF, ByVal mRectangle As Rectangle) As Boolean
-    ' CInt rounds to the nearest integer, halves to even, so a point just outside an edge may be
-    ' counted inside.
-    Return mRectangle.Contains(New Point(CInt(p1.X), CInt(p1.Y)))
+    ' The point is tested without rounding; left and top edges count as inside, right and bottom
+    ' edges do not.
+    Return CType(mRectangle, RectangleF).Contains(p1)
   End Function
 
 
@@ -148,8 +148,8 @@ Class PointAndLine
 
     ' Both denominators are nonzero here because tmp was nonzero; the one on the next line equals
     ' -tmp.
-    intersection.X = CInt((CDbl(((b.X - a.X) * (c.X - d.X) * (c.Y - a.Y) - c.X * (b.X - a.X) * (c.Y - d.Y) + a.X * (b.Y - a.Y) * (c.X - d.X))) / CDbl(((b.Y - a.Y) * (c.X - d.X) - (b.X - a.X) * (c.Y - d.Y)))))
-    intersection.Y = CInt((CDbl(((b.Y - a.Y) * (c.Y - d.Y) * (c.X - a.X) - c.Y * (b.Y - a.Y) * (c.X - d.X) + a.Y * (b.X - a.X) * (c.Y - d.Y))) / CDbl(((b.X - a.X) * (c.Y - d.Y) - (b.Y - a.Y) * (c.X - d.X)))))
+    intersection.X = CInt(((CDbl(b.X - a.X) * (c.X - d.X) * (c.Y - a.Y) - CDbl(c.X) * (b.X - a.X) * (c.Y - d.Y) + CDbl(a.X) * (b.Y - a.Y) * (c.X - d.X)) / CDbl(((b.Y - a.Y) * (c.X - d.X) - (b.X - a.X) * (c.Y - d.Y)))))
+    intersection.Y = CInt(((CDbl(b.Y - a.Y) * (c.Y - d.Y) * (c.X - a.X) - CDbl(c.Y) * (b.Y - a.Y) * (c.X - d.X) + CDbl(a.Y) * (b.X - a.X) * (c.Y - d.Y)) / CDbl(((b.X - a.X) * (c.Y - d.Y) - (b.Y - a.Y) * (c.X - d.X)))))
 
 
     ' The point is compared after CInt rounding, and each product is <= 0 only when the point lies
