@@ -479,17 +479,18 @@ Partial Public Class PanelCheckLabel
     End Sub
     Private Function GetTXTSize(ByVal str As String, ByVal myfont As Font) As SizeF
 
-        Dim g As Graphics = Me.CreateGraphics()
-        Dim mxsizeF As SizeF = g.MeasureString(str, myfont)
-        Return mxsizeF
+        Using g As Graphics = Me.CreateGraphics()
+            Dim mxsizeF As SizeF = g.MeasureString(str, myfont)
+            Return mxsizeF
+        End Using
 
     End Function
 
     Protected Overrides Sub OnKeyUp(e As KeyEventArgs)
         MyBase.OnKeyUp(e)
-        ' Releasing Space resets the look and then raises Click, so keyboard activation reaches
-        ' Click handlers. The selection itself only changes on a left mouse button press.
-        If e.KeyCode = Keys.Space Then _ControlState = EnumControlState.Default : Invalidate() : OnClick(e)
+        ' Releasing Space resets the look, and the base button raises Click, so keyboard activation
+        ' reaches Click handlers. The selection itself only changes on a left mouse button press.
+        If e.KeyCode = Keys.Space Then _ControlState = EnumControlState.Default : Invalidate()
     End Sub
 #End Region
 
@@ -570,9 +571,8 @@ Partial Public Class PanelCheckLabel
         Dim textRect As Rectangle
         CalculateRect(imageRect, textRect)
         If Not Image Is Nothing Then
-            ' Only the top-left _ImageSize part of the image, in pixels, is drawn, scaled into
-            ' imageRect.
-            g.DrawImage(Image, imageRect, 0, 0, _ImageSize.Width, _ImageSize.Height, GraphicsUnit.Pixel)
+            ' The whole image is drawn, scaled into imageRect.
+            g.DrawImage(Image, imageRect)
         End If
         ' ForeColor is kept only if _ControlState matches none of the cases below. A disabled
         ' control always uses the grey UselessColor.
@@ -630,7 +630,7 @@ Partial Public Class PanelCheckLabel
                 textRect = New Rectangle(imageRect.Right + _Margin, _Margin, realTextWidth, Height - (_Margin * 2))
             Case Windows.Forms.TextImageRelation.TextAboveImage
                 imageRect = New Rectangle((Width - _ImageSize.Width) / 2, (Height - _ImageSize.Height - _Margin), _ImageSize.Width, _ImageSize.Height)
-                textRect = New Rectangle(_Margin, _Margin, Width - (_Margin * 2), Height - imageRect.Y - _Margin)
+                textRect = New Rectangle(_Margin, _Margin, Width - (_Margin * 2), imageRect.Y - _Margin)
             Case Windows.Forms.TextImageRelation.TextBeforeImage
                 imageRect = New Rectangle((Width + dWidth) / 2 - _ImageSize.Width, (Height - _ImageSize.Height) / 2, _ImageSize.Width, _ImageSize.Height)
                 textRect = New Rectangle((Width - dWidth) / 2, _Margin, realTextWidth, Height - (_Margin * 2))
@@ -653,7 +653,9 @@ Partial Public Class PanelCheckLabel
             ' The old Region is disposed before it is replaced, because this runs on every resize
             ' and paint.
             If Region IsNot Nothing Then Region.Dispose()
-            Region = New Region(path.ToGraphicsBezierPath())
+            Using bezierPath As Drawing2D.GraphicsPath = path.ToGraphicsBezierPath()
+                Region = New Region(bezierPath)
+            End Using
         End If
     End Sub
 #End Region
