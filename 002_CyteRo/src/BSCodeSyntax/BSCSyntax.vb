@@ -332,7 +332,7 @@ Public Class BSCSyntax
                 Str(i) = Mid(sText, iBegin, iEnd - iBegin + 1)
                 iBegin = -1
             Else
-                Str(i) = Mid(sText, iBegin, iEnd - iBegin + 1)
+                Str(i) = Mid(sText, iBegin, iEnd - iBegin)
                 iBegin = iEnd + 1
             End If
             ' The backslash must be escaped first. Otherwise the backslashes added before braces
@@ -441,7 +441,7 @@ Public Class BSCSyntax
                     End If
                 End If
                 If m_sLnCommFlag2 <> "" Then
-                    If InStr(1, sWord, m_sLnCommFlag2, vbBinaryCompare) = 1 Then
+                    If StrComp(sWord, m_sLnCommFlag2, vbBinaryCompare) = 0 Then
                         m_iCommState = 2
                         sWord = m_sCommRtfHead & sWord
                         TreatComment = True
