@@ -81,8 +81,8 @@ Public Class BSComboBoxList
     End Sub
 
     Private Sub TextBox_KeyPress(ByVal sender As TextBox, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        ' Enter focuses each label whose text starts with the typed text. Later matches take focus
-        ' from earlier ones.
+        ' Enter scrolls to each label whose text starts with the typed text. Later matches replace
+        ' earlier ones.
         If e.KeyChar = ChrW(13) Then
             e.Handled = True
             For Each c As Object In Me.Controls
@@ -90,7 +90,7 @@ Public Class BSComboBoxList
                     If TypeOf c Is Label Then
                         Dim mybs As Label = c
                         If sender.Text = Mid(mybs.Text, 1, sender.Text.Length) Then
-                            mybs.Focus()
+                            Me.ScrollControlIntoView(mybs)
                         End If
                     End If
                 Catch
