@@ -5,11 +5,11 @@ Public Class BSMD5
     '获得MD5
     Public Shared Function Getmd5(ByVal Path As String) As String
         Try
-            Dim fileInfo As New FileStream(Path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            Dim fileData(CInt(fileInfo.Length - 1)) As Byte
-            fileInfo.Read(fileData, 0, CInt(fileInfo.Length))
-            fileInfo.Close()
-            fileInfo.Dispose()
+            Dim fileData() As Byte
+            Using fileInfo As New FileStream(Path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                ReDim fileData(CInt(fileInfo.Length - 1))
+                fileInfo.Read(fileData, 0, CInt(fileInfo.Length))
+            End Using
             Dim md5Provider As MD5 = New MD5CryptoServiceProvider
             Dim hashValue As Byte() = md5Provider.ComputeHash(fileData)
             Dim resStr As String = BitConverter.ToString(hashValue)
