@@ -252,6 +252,7 @@ Public Class BSNavigationBarPanel
             ' Both gradient ends are the same color, so this fills the panel with one solid color.
             Dim linGrB As New System.Drawing.Drawing2D.LinearGradientBrush(rec, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), System.Drawing.Drawing2D.LinearGradientMode.Horizontal)
             e.Graphics.FillRectangle(linGrB, rec)
+            linGrB.Dispose()
 
             '上边线
             If BSFrameTop Then
@@ -261,6 +262,7 @@ Public Class BSNavigationBarPanel
                 Dim point2 As Point = New Point(Me.Width - 1, 0)
                 Dim setPen As New Pen(BSSegmentingLineColor, 1.0F)
                 e.Graphics.DrawLine(setPen, point1, point2)
+                setPen.Dispose()
             End If
             '下边线
             If BSFrameButton Then
@@ -268,6 +270,7 @@ Public Class BSNavigationBarPanel
                 Dim point2 As Point = New Point(Me.Width - 1, Me.Height - 1)
                 Dim setPen As New Pen(BSSegmentingLineColor, 1.0F)
                 e.Graphics.DrawLine(setPen, point1, point2)
+                setPen.Dispose()
 
             End If
             '左边线
@@ -276,6 +279,7 @@ Public Class BSNavigationBarPanel
                 Dim point2 As Point = New Point(0, Me.Height - 1)
                 Dim setPen As New Pen(BSSegmentingLineColor, 1.0F)
                 e.Graphics.DrawLine(setPen, point1, point2)
+                setPen.Dispose()
 
             End If
             '右边线
@@ -284,6 +288,7 @@ Public Class BSNavigationBarPanel
                 Dim point2 As Point = New Point(Me.Width - 1, Me.Height - 1)
                 Dim setPen As New Pen(BSSegmentingLineColor, 1.0F)
                 e.Graphics.DrawLine(setPen, point1, point2)
+                setPen.Dispose()
 
             End If
             Dim IcoSize As New Size(0, 0)
@@ -362,8 +367,8 @@ Public Class BSNavigationBarPanel
             BSColorB = BSBackColor.B
         End If
         ' Channels are clamped to the base above, so "<= 0" means the fade back has arrived. Every
-        ' channel moves by the same step, so they arrive on the same tick.
-        If (BSBackColor.R - BSColorR <= 0) Or (BSBackColor.G - BSColorG <= 0) Or (BSBackColor.B - BSColorB <= 0) Then
+        ' channel must arrive before the timer stops.
+        If (BSBackColor.R - BSColorR <= 0) And (BSBackColor.G - BSColorG <= 0) And (BSBackColor.B - BSColorB <= 0) Then
             likai.Enabled = False
         Else
             If BSColorR = Me.BSBackColor.R And BSColorG = Me.BSBackColor.G And BSColorB = Me.BSBackColor.B Then
