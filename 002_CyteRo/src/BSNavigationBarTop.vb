@@ -434,6 +434,7 @@ Public Class BSNavigationBarTop
         ' Both gradient colors are the same, so this fills solid with the current fade color.
         Dim lgbB As New Drawing2D.LinearGradientBrush(rB, Color.FromArgb(BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
         e.Graphics.FillRectangle(lgbB, rB)
+        lgbB.Dispose()
 
         '========================================================================================
         '图标
@@ -471,6 +472,8 @@ Public Class BSNavigationBarTop
         Dim textBrush As New SolidBrush(Me.BSTextColor)
         '画字符串
         e.Graphics.DrawString(Me.BSText, Me.BSTextFont, textBrush, textRectangle, textSF)
+        textBrush.Dispose()
+        textSF.Dispose()
         '========================================================================================
 
 
@@ -510,6 +513,7 @@ Public Class BSNavigationBarTop
                 Dim 结束 As New Point(0, (Me.Height - ChangDu) / 2 + ChangDu)
                 Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
                 e.Graphics.DrawLine(P, 开始, 结束)
+                P.Dispose()
             End If
         End If
         If _BSShowSegmentingLineRight = True Then
@@ -521,6 +525,7 @@ Public Class BSNavigationBarTop
                 Dim 结束 As New Point(Me.Width - 1, (Me.Height - ChangDu) / 2 + ChangDu)
                 Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
                 e.Graphics.DrawLine(P, 开始, 结束)
+                P.Dispose()
             End If
         End If
 
@@ -531,24 +536,28 @@ Public Class BSNavigationBarTop
             ' Border lines use the separator color, as there is no separate border color.
             Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(P, 开始, 结束)
+            P.Dispose()
         End If
         If _BSFrameButton = True Then
             Dim 开始 As New Point(0, Me.Height - 1)
             Dim 结束 As New Point(Me.Width - 1, Me.Height - 1)
             Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(P, 开始, 结束)
+            P.Dispose()
         End If
         If _BSFrameLeft = True Then
             Dim 开始 As New Point(0, 0)
             Dim 结束 As New Point(0, Me.Height - 1)
             Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(P, 开始, 结束)
+            P.Dispose()
         End If
         If _BSFrameRight = True Then
             Dim 开始 As New Point(Me.Width - 1, 0)
             Dim 结束 As New Point(Me.Width - 1, Me.Height - 1)
             Dim P As Pen = New Pen(_BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(P, 开始, 结束)
+            P.Dispose()
         End If
     End Sub
 
@@ -602,8 +611,8 @@ Public Class BSNavigationBarTop
             BSColorB = BSBackColor.B
         End If
 
-        ' The fade back stops as soon as any one channel has returned to its base value.
-        If BSBackColor.R - BSColorR <= 0 Or BSBackColor.G - BSColorG <= 0 Or BSBackColor.B - BSColorB <= 0 Then
+        ' The fade back stops once every channel has returned to its base value.
+        If BSBackColor.R - BSColorR <= 0 And BSBackColor.G - BSColorG <= 0 And BSBackColor.B - BSColorB <= 0 Then
             likai.Enabled = False
         Else
             If BSColorR = BSBackColor.R And BSColorG = BSBackColor.G And BSColorB = BSBackColor.B Then
