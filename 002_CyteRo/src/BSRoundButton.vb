@@ -129,7 +129,7 @@ Public Class BSRoundButton
             _size = value
         End Set
     End Property
-    Private _size As Size
+    Private _size As Size = New Size(120, 45)
 
     <Category("文本设置")> _
    <Browsable(True)> _
@@ -149,7 +149,7 @@ Public Class BSRoundButton
     <Category("文本设置")> _
     <Browsable(True)> _
    <Description("字体颜色.")> _
- <DefaultValue(GetType(Boolean), "255, 0, 0, 0")> _
+ <DefaultValue(GetType(Color), "255, 0, 0, 0")> _
     Public Property BSFontColor() As Color
         Get
             Return _FontColor
@@ -217,7 +217,7 @@ Public Class BSRoundButton
     <Category("图片设置")> _
     <Browsable(True)> _
       <Description("速度.")> _
-<DefaultValue(GetType(Single), "2")> _
+<DefaultValue(GetType(Single), "8")> _
     Public Property BSSpeed() As Single
         Get
             Return _speed
@@ -313,6 +313,8 @@ Public Class BSRoundButton
             ' For a 180x180 control this is a 116 circle at x = (180 - 116)/2 = 32, with its
             ' top at the current glow inset.
             g.FillEllipse(PGB, (Me.Width - (Me.Height - OffSideWidth * 2)) / 2, SideWidth, Me.Height - OffSideWidth * 2, Me.Height - OffSideWidth * 2)
+            PGB.Dispose()
+            gp.Dispose()
 
             If BSImage IsNot Nothing Then
                 Select Case BackgroundImageLayout
@@ -359,13 +361,18 @@ Public Class BSRoundButton
             drawFormat.LineAlignment = BSLineAlignment
             Dim sbrush As SolidBrush = New SolidBrush(BSFontColor)
             g.DrawString(BSTxt, BSFont, sbrush, r, drawFormat)
+            sbrush.Dispose()
+            drawFormat.Dispose()
         End If
     End Sub
 
     Private Sub BSRoundButton_MouseLeave(sender As Object, e As EventArgs) Handles Me.MouseLeave
-        ' Resets the counter for the fade phase. Clearing the flag makes Timer1 grow the inset
-        ' back to 20 and makes Timer2 fade the dots if it is running.
-        jishu = 0
+        ' Resets the counter for the fade phase unless fading has already begun. Clearing the
+        ' flag makes Timer1 grow the inset back to 20 and makes Timer2 fade the dots if it is
+        ' running.
+        If fangxiang Then
+            jishu = 0
+        End If
         Timer1.Start()
         fangxiang = False
     End Sub
