@@ -462,6 +462,7 @@ Public Class BSStatisticalCard
         ' BSOffset.Width on both sides. With the 406x203 default size, a line height of 50 and
         ' offset (20, 0), it runs from x 20 to 386 at y 153.
         g.DrawLine(fg, New Point(BSOffset.Width, Me.Height - BSLineHight - BSOffset.Height), New Point(Me.Width - BSOffset.Width, Me.Height - BSLineHight - BSOffset.Height))
+        fg.Dispose()
         Dim sfSize As SizeF = GetTXTSize(_TextBottomStr, _TextFontBottom)
         ' The today row starts 10 px below the divider, so with the defaults its top is at y 163.
         Dim txtfmbounds As Rectangle = New Rectangle(BSOffset.Width, Me.Height - BSLineHight - BSOffset.Height + 10, sfSize.Width, sfSize.Height)
@@ -486,6 +487,7 @@ Public Class BSStatisticalCard
         ' height minus 10, so its bottom edge stays 10 px above the line whatever the font size.
         txtfmbounds = New Rectangle(BSOffset.Width, Me.Height - BSLineHight - BSOffset.Height - sfSize.Height - 10, sfSize.Width, sfSize.Height)
 
+        txtfglb.Dispose()
         txtfglb = New SolidBrush(_TextColorBottomtop1)
 
         g.DrawString(_TextBottomStrtop1, _TextFontBottomtop1, txtfglb, txtfmbounds, sf)
@@ -502,6 +504,7 @@ Public Class BSStatisticalCard
         sfSize = GetTXTSize(_TextBottomStrtop2, _TextFontBottomtop2)
         txtfmbounds = New Rectangle(BSOffset.Width + na1, Me.Height - BSLineHight - BSOffset.Height - sfSize.Height - 10, sfSize.Width, sfSize.Height)
 
+        txtfglb.Dispose()
         txtfglb = New SolidBrush(_TextColorBottomtop2)
 
         g.DrawString(_TextBottomStrtop2, _TextFontBottomtop2, txtfglb, txtfmbounds, sf)
@@ -524,6 +527,7 @@ Public Class BSStatisticalCard
         '顶部标题
         sfSize = GetTXTSize(_TextTopStr, _TextFontTop)
         txtfmbounds = New Rectangle(BSOffset.Width, BSTextTopHight + BSOffset.Height, sfSize.Width, sfSize.Height)
+        txtfglb.Dispose()
         txtfglb = New SolidBrush(_TextColorTop)
         g.DrawString(_TextTopStr, _TextFontTop, txtfglb, txtfmbounds, sf)
         Dim TitleIco As Size = New Size(0, 0)
@@ -541,8 +545,11 @@ Public Class BSStatisticalCard
         '顶部值
         sfSize = GetTXTSize(_TextTopStrNumber, _TextFontTopNumber)
         txtfmbounds = New Rectangle(BSOffset.Width, BSTextTopHight + BSOffset.Height + na, sfSize.Width, sfSize.Height)
+        txtfglb.Dispose()
         txtfglb = New SolidBrush(_TextColorTopNumber)
         g.DrawString(_TextTopStrNumber, _TextFontTopNumber, txtfglb, txtfmbounds, sf)
+        txtfglb.Dispose()
+        sf.Dispose()
     End Sub
 
 
@@ -570,6 +577,7 @@ Public Class BSStatisticalCard
         ' narrowed to an integer Rectangle.
         sizef.Width = sizef.Width + 1
         sizef.Height = sizef.Height + 1
+        g.Dispose()
         Return sizef
     End Function
 
