@@ -39,7 +39,10 @@ Public Class TextEdit
             Return MyBase.Text
         End Get
         Set(ByVal value As String)
+            If value Is Nothing Then value = String.Empty
             If Me.m_inpType = EditType.BSCurrency Then
+                Dim d As Decimal
+                If value <> String.Empty AndAlso Not Decimal.TryParse(value, d) Then Exit Property
                 Dim i As Integer = value.IndexOf(".")
                 If i <> (-1) Then
                     If value.Length - i < 3 Then
@@ -108,6 +111,11 @@ Public Class TextEdit
             sTemp = ToDBC(sTemp)
             Dim len As Integer = System.Text.Encoding.Default.GetByteCount(sTemp)
             If Not IsValid(sTemp, True) OrElse len > MaxLength Then Return True
+            Dim sClip As String = CType(iData.GetData(DataFormats.Text), String)
+            If sClip IsNot Nothing AndAlso Me.m_inpType <> EditType.BSString Then
+                Me.SelectedText = ToDBC(sClip)
+                Return True
+            End If
         End If
 
 
