@@ -50,8 +50,8 @@ Partial Friend Class MainForm
             Dim lastRow As Integer = _sourceTable.Rows.Count - 1
             For rowIndex As Integer = 0 To lastRow
                 Dim record As ProjectRecord = New ProjectRecord()
-                ' A failed parse skips the row's remaining columns, but the partly filled record
-                ' is still added below.
+                ' A failed parse skips the row's remaining columns, and the partly filled record
+                ' is not added.
                 Try
                     For columnIndex As Integer = 0 To _sourceTable.Columns.Count - 1
                         Dim columnName As String = CStr(_sourceTable.Columns(columnIndex).ColumnName)
@@ -79,6 +79,7 @@ Partial Friend Class MainForm
                         Next
                     Next
                 Catch ex As Exception
+                    Continue For
                 End Try
                 records.Add(record)
             Next
