@@ -31,13 +31,13 @@ Partial Class CategoryTreeForm
         Dim prm As List(Of ProjectRecord)
         ' An empty table leaves the tree as it is. After a refresh that cleared the nodes, the
         ' tree then stays empty.
-        reload = dt.Rows.Count > 0
+        reload = e.Error Is Nothing AndAlso dt.Rows.Count > 0
         If reload Then
             prm = New List(Of ProjectRecord)
             For j As Integer = 0 To dt.Rows.Count - 1
                 Dim y = New ProjectRecord
-                ' A conversion failure stops filling this record at that column, but the record is
-                ' still added with whatever was set before it.
+                ' A conversion failure stops filling this record at that column, and the record is
+                ' left out.
                 Try
                     For i As Integer = 0 To dt.Columns.Count - 1
                         Dim fi As String = dt.Columns(i).ColumnName
@@ -73,10 +73,10 @@ Partial Class CategoryTreeForm
                             k += 1
                         Loop
                     Next
+                    prm.Add(y)
                 Catch ex As Exception
 
                 End Try
-                prm.Add(y)
             Next
             BSTreeListView1(prm)
 
@@ -90,6 +90,11 @@ Partial Class CategoryTreeForm
             If Not progressForm.IsDisposed Then
                 progressForm.ForceClose()
             End If
+        End If
+
+        If e.Error IsNot Nothing Then
+            Dim err = New MsgBoxErr(ResourceStrings.qjg(1880), e.Error.Message)
+            err.ShowDialog()
         End If
 
     End Sub
@@ -246,6 +251,7 @@ Partial Class CategoryTreeForm
 
                 If n2 IsNot Nothing Then
                     TreeListView1.BeginUpdate()
+                    Try
                     Dim y As New ProjectRecord
                     Dim y2 As New ProjectRecord
                     y = ProjectRepository.LoadEntityById(CInt(n.Tag.ToString))
@@ -258,11 +264,14 @@ Partial Class CategoryTreeForm
                     ' place without detaching the focused node.
                     n2.Owner.Remove(n2)
                     n.Owner.InsertAfter(n2, n)
-                    TreeListView1.EndUpdate()
+                    Finally
+                        TreeListView1.EndUpdate()
+                    End Try
                 End If
             End If
         Catch ex As Exception
-
+            Dim err = New MsgBoxErr(ResourceStrings.qjg(1880), ex.Message)
+            err.ShowDialog()
         End Try
     End Sub
 
@@ -275,6 +284,7 @@ Partial Class CategoryTreeForm
 
                 If n2 IsNot Nothing Then
                     TreeListView1.BeginUpdate()
+                    Try
                     Dim y As New ProjectRecord
                     Dim y2 As New ProjectRecord
                     y = ProjectRepository.LoadEntityById(CInt(n.Tag.ToString))
@@ -285,11 +295,14 @@ Partial Class CategoryTreeForm
                     ' sibling.
                     n.Owner.Remove(n)
                     n2.Owner.InsertAfter(n, n2)
-                    TreeListView1.EndUpdate()
+                    Finally
+                        TreeListView1.EndUpdate()
+                    End Try
                 End If
             End If
         Catch ex As Exception
-
+            Dim err = New MsgBoxErr(ResourceStrings.qjg(1880), ex.Message)
+            err.ShowDialog()
         End Try
     End Sub
 
