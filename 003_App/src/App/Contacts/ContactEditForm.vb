@@ -62,6 +62,10 @@ Friend Class ContactEditForm
     End Sub
 
     Private Sub LoadWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles LoadWorker.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim err As New CyteRo.MsgBoxErr("错误", e.Error.Message)
+            err.ShowDialog()
+        End If
         Call 写入数据到控件(link)
     End Sub
 End Class
