@@ -340,6 +340,7 @@ Partial Friend Class ProjectRepository
 
         ' The fields are taken by column position 0-4, so the statement must select them in this
         ' order. With no row, a default ProjectRecord is returned rather than Nothing.
+        Try
         If sdr.Read = True Then
             resulest.ProjectId = sdr.GetValue(0)
             resulest.XiangMuMingCheng = sdr.GetValue(1)
@@ -352,6 +353,9 @@ Partial Friend Class ProjectRepository
             sdr.Close()
             Return resulest
         End If
+        Finally
+            sdr.Close()
+        End Try
 
     End Function
 
@@ -542,6 +546,7 @@ Partial Friend Class ProjectRepository
         sdr = db.ExecuteReader2(Sql, p1)
 
         ' With no matching row, the new ProjectRecord is returned with its defaults, not Nothing.
+        Try
         If sdr.Read = True Then
             Dim i As Integer = 0
             For Each row As Hashtable In resulest.Rows.ToArray()
@@ -557,6 +562,9 @@ Partial Friend Class ProjectRepository
             sdr.Close()
             Return resulest
         End If
+        Finally
+            sdr.Close()
+        End Try
     End Function
 
     Public Shared Function SaveProjectChanges(ByVal e As Object) As Boolean
