@@ -24,7 +24,9 @@ Namespace App.Data2
             sp(1).Value = endDate
             Dim sr As New SqliteDatabase
 
-            Return Convert.ToDecimal(sr.ExecuteScalar2(mySql, sp))
+            Dim total As Object = sr.ExecuteScalar2(mySql, sp)
+            If total Is Nothing OrElse IsDBNull(total) Then Return 0
+            Return Convert.ToDecimal(total)
 
         End Function
 
@@ -273,7 +275,7 @@ Namespace App.Data2
             Next i
             Dim pra As SQLiteParameter()
             pra = zp.ToArray
-            mySql += dd
+            mySql += IIf(dd = "", "1=1", dd)
             Dim gl As New SqliteDatabase
             Return gl.ExecuteDataSetWithParameters(mySql, pra).Tables(0)
 
@@ -331,7 +333,7 @@ Namespace App.Data2
             Next i
             Dim pra As SQLiteParameter()
             pra = zp.ToArray
-            mySql += dd
+            mySql += IIf(dd = "", "1=1", dd)
             Dim gl As New SqliteDatabase
             Return gl.ExecuteDataSetWithParameters(mySql, pra).Tables(0)
 
@@ -346,6 +348,7 @@ Namespace App.Data2
             sp(0).Value = id
             Dim sr As New SqliteDatabase
             Dim dr As SQLiteDataReader = sr.ExecuteReader2(mySql, sp)
+            Try
             If dr.Read Then
                 ' Columns are read by position 0 to 4: id, name, remark, parent code, sort order.
                 ' The statement must return them in that order. CStr and CLng reject DBNull, so
@@ -362,6 +365,9 @@ Namespace App.Data2
                 dr.Close()
                 Return record
             End If
+            Finally
+                dr.Close()
+            End Try
         End Function
 
         Public Shared Function ExistsById(ByVal id As Long) As Boolean
