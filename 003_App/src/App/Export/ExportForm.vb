@@ -81,6 +81,11 @@ Friend Class ExportForm
             End If
         End If
 
+        If e.Error IsNot Nothing Then
+            Dim msgErr As New CyteRo.MsgBoxErr(ResourceStrings.GetString(1880), e.Error.Message)
+            msgErr.ShowDialog()
+        End If
+
     End Sub
 
 #End Region
@@ -128,6 +133,11 @@ Friend Class ExportForm
             If iisss Then
                 Me.MM1.ForceClose()
             End If
+        End If
+
+        If e.Error IsNot Nothing Then
+            Dim msgErr As New CyteRo.MsgBoxErr(ResourceStrings.GetString(1880), e.Error.Message)
+            msgErr.ShowDialog()
         End If
 
     End Sub
@@ -375,6 +385,10 @@ Friend Class ExportForm
             End If
 
         Catch ex As Exception
+            If isconfirm Then
+                msgErr = New CyteRo.MsgBoxErr(ResourceStrings.GetString(1880), ResourceStrings.GetString(3744))
+                msgErr.ShowDialog()
+            End If
         End Try
 
     End Sub
