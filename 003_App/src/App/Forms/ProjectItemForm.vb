@@ -26,7 +26,10 @@ Partial Friend Class ProjectItemForm
         If Not m_Update Then
             ShowItem(m_Shebei)
         Else
-            BackgroundWorker1.RunWorkerAsync()
+            BsTextBox2.Enabled = False
+            BsTextBox3.Enabled = False
+            BsButton5.Enabled = False
+            BackgroundWorker1.RunWorkerAsync(CInt(m_Shebei.ProjectId))
         End If
 
     End Sub
@@ -48,7 +51,7 @@ Partial Friend Class ProjectItemForm
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         '加载项目信息
-        m_Shebei = App.Data.ProjectRepository.GetProjectById(CInt(m_Shebei.ProjectId))
+        e.Result = App.Data.ProjectRepository.GetProjectById(CInt(e.Argument))
 
     End Sub
 
@@ -56,7 +59,17 @@ Partial Friend Class ProjectItemForm
     ''' Runs on the UI thread, so the controls can be set here.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim a As New CyteRo.MsgBoxErr("出错提示", e.Error.Message)
+            a.ShowDialog()
+            Me.DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
+        m_Shebei = CType(e.Result, App.Models.ProjectRecord)
         ShowItem(m_Shebei)
+        BsTextBox2.Enabled = True
+        BsTextBox3.Enabled = True
+        BsButton5.Enabled = True
     End Sub
 
     Private Sub BsButton5_Click(sender As Object, e As EventArgs) Handles BsButton5.Click
