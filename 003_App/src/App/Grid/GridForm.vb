@@ -51,6 +51,10 @@ Class GridForm
                 myw.ForceClose()
             End If
         End If
+        If e.Error IsNot Nothing Then
+            Dim err As New MsgBoxErr(ResourceStrings.GetString(1880), e.Error.Message)
+            err.ShowDialog()
+        End If
     End Sub
 
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
@@ -68,6 +72,10 @@ Class GridForm
             If Not myw.IsDisposed Then
                 myw.ForceClose()
             End If
+        End If
+        If e.Error IsNot Nothing Then
+            Dim err As New MsgBoxErr(ResourceStrings.GetString(1880), e.Error.Message)
+            err.ShowDialog()
         End If
     End Sub
 
@@ -165,8 +173,8 @@ Class GridForm
     End Function
 
     ''' <summary>
-    ''' Builds a Contact from the grid row by reflection. On any exception it returns the partly
-    ''' filled person, so callers check ID &gt; 0 before using it.
+    ''' Builds a Contact from the grid row by reflection. On any exception it returns a new empty
+    ''' person, so callers check ID &gt; 0 before using it.
     ''' </summary>
     Private Function GetRowContact(rowIndex As Integer) As Contact
         Dim person As New Contact
@@ -195,7 +203,7 @@ Class GridForm
                 Next
             Next
         Catch ex As Exception
-            Return person
+            Return New Contact
         End Try
         Return person
     End Function
