@@ -290,6 +290,7 @@ Friend Class ReportQueries
         jd(0).Value = id
         Dim db As New SqliteDatabase
         Dim reader As SQLiteDataReader = db.ExecuteReader2(sql, jd)
+        Try
         If reader.Read() Then
             leibie.ID = CLng(reader.GetValue(0))
             leibie.BianHao = CLng(reader.GetValue(1))
@@ -303,6 +304,9 @@ Friend Class ReportQueries
         End If
         reader.Close()
         Return leibie
+        Finally
+            reader.Close()
+        End Try
     End Function
     ''' <summary>
     ''' Reads a count from the first column. Any positive count means True, and no row at all means
@@ -396,6 +400,7 @@ Friend Class ReportQueries
         jd(0).Value = id
         Dim db As New SqliteDatabase
         Dim reader As SQLiteDataReader = db.ExecuteReader2(sql, jd)
+        Try
         If reader.Read() Then
             Dim column As Integer = 0
             For Each row As Hashtable In leibie.Rows.ToArray()
@@ -411,6 +416,9 @@ Friend Class ReportQueries
         End If
         reader.Close()
         Return leibie
+        Finally
+            reader.Close()
+        End Try
     End Function
     ''' <summary>
     ''' Three passes over the same Rows snapshot must skip exactly the same rows (those whose
