@@ -39,6 +39,11 @@ Partial Class ContactEditForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If (e.Error IsNot Nothing) Then
+            Dim loadFailedMsg As New MsgBoxErr(ResourceStrings.qjg(1880), e.Error.Message)
+            loadFailedMsg.ShowDialog()
+            Return
+        End If
         Me.FillTextBoxes(Me.currentContact)
     End Sub
 
