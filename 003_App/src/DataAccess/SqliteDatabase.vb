@@ -224,9 +224,10 @@ Partial Friend Class SqliteDatabase
             Dim cmd = CreateCommand(sql, parameters)
 
             result = cmd.ExecuteNonQuery()
-            CloseIfOpen()
         Catch ex As Exception
             Throw ex
+        Finally
+            CloseIfOpen()
         End Try
         Return result
 
@@ -237,7 +238,7 @@ Partial Friend Class SqliteDatabase
         Try
             Dim cmd = CreateCommand(sql, parameters, tran)
             result = cmd.ExecuteNonQuery()
-            CloseIfOpen()
+            If tran Is Nothing Then CloseIfOpen()
         Catch ex As Exception
             Throw ex
         End Try
@@ -255,9 +256,10 @@ Partial Friend Class SqliteDatabase
 
 
             result = cmd.ExecuteScalar
-            CloseIfOpen()
         Catch ex As Exception
             Throw ex
+        Finally
+            CloseIfOpen()
         End Try
         Return result
 
@@ -268,7 +270,7 @@ Partial Friend Class SqliteDatabase
             Dim cmd = CreateCommand(sql, parameters, tran)
 
             result = cmd.ExecuteScalar
-            CloseIfOpen()
+            If tran Is Nothing Then CloseIfOpen()
         Catch ex As Exception
             Throw ex
         End Try
@@ -287,6 +289,7 @@ Partial Friend Class SqliteDatabase
             ' only when the caller closes the reader, so the reader must always be closed.
             result = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            CloseIfOpen()
             Throw ex
         End Try
 
@@ -314,12 +317,15 @@ Partial Friend Class SqliteDatabase
         Dim dataA As SQLiteDataAdapter
         result = New DataSet
         Dim cmd = CreateCommand(sql, Nothing)
-
-        dataA = New SQLiteDataAdapter(cmd)
-        ' Each result set of the query becomes one table in the DataSet.
-        dataA.Fill(result)
-
-        CloseIfOpen()
+        Try
+            dataA = New SQLiteDataAdapter(cmd)
+            ' Each result set of the query becomes one table in the DataSet.
+            dataA.Fill(result)
+        Finally
+            CloseIfOpen()
+            If dataA IsNot Nothing Then dataA.Dispose()
+            cmd.Dispose()
+        End Try
         Return result
 
     End Function
@@ -328,9 +334,11 @@ Partial Friend Class SqliteDatabase
         result = New DataSet
         Dim cmd = CreateCommand(sql, parameters)
         Dim dataA = New SQLiteDataAdapter(cmd)
-        dataA.Fill(result)
-
-        CloseIfOpen()
+        Try
+            dataA.Fill(result)
+        Finally
+            CloseIfOpen()
+        End Try
         Return result
 
     End Function
@@ -342,7 +350,7 @@ Partial Friend Class SqliteDatabase
         dataA = New SQLiteDataAdapter(cmd)
         dataA.Fill(result)
 
-        CloseIfOpen()
+        If tran Is Nothing Then CloseIfOpen()
         Return result
 
     End Function
