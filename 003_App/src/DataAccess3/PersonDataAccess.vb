@@ -25,7 +25,9 @@ Class PersonDataAccess
 
         Dim ob_sql As New DataAccess.SqliteDatabase
         ' When no row matches, SQL SUM yields NULL, not 0.
-        Return Convert.ToDecimal(ob_sql.ExecuteScalar2(s_sql, ob_arr))
+        Dim o_sum As Object = ob_sql.ExecuteScalar2(s_sql, ob_arr)
+        If IsDBNull(o_sum) Then Return 0D
+        Return Convert.ToDecimal(o_sum)
     End Function
     ''' <summary>
     ''' 查询某段日期的总个数
@@ -139,15 +141,15 @@ Class PersonDataAccess
         Dim s_sql As String
         Dim ob_person As New AddressBook.Contact
         If s_oql = "" Then
-            ' LeiXing_ID = LeiXing_ID compares the column with itself. It is true for every row
-            ' except those where LeiXing_ID is NULL, so only those rows are dropped.
-            s_sql = "SELECT " & ob_person.ExportAll() & "  FROM zhongyao_shouzhichu where  CrtTime>@CrtTime1  and  CrtTime<@CrtTime2  and LeiXing_ID=LeiXing_ID;"
+            ' LeiXing_ID is compared with the keyword, so only rows whose LeiXing_ID equals it
+            ' are kept.
+            s_sql = "SELECT " & ob_person.ExportAll() & "  FROM zhongyao_shouzhichu where  CrtTime>@CrtTime1  and  CrtTime<@CrtTime2  and LeiXing_ID=@LeiXing_ID;"
         Else
-            s_sql = "SELECT " & s_oql & "  FROM zhongyao_shouzhichu where  CrtTime>@CrtTime1  and  CrtTime<@CrtTime2  and LeiXing_ID=LeiXing_ID;"
+            s_sql = "SELECT " & s_oql & "  FROM zhongyao_shouzhichu where  CrtTime>@CrtTime1  and  CrtTime<@CrtTime2  and LeiXing_ID=@LeiXing_ID;"
         End If
         Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@CrtTime1", DbType.DateTime), _
                                            New SQLite.SQLiteParameter("@CrtTime2", DbType.DateTime), _
-                                           New SQLite.SQLiteParameter("@ORM_TableName", DbType.String)}
+                                           New SQLite.SQLiteParameter("@LeiXing_ID", DbType.String)}
 
         ob_arr(0).Value = Format(startDate, ResourceStrings.qjg(1838))
         ob_arr(1).Value = Format(endDate, ResourceStrings.qjg(1838))
@@ -197,11 +199,11 @@ Class PersonDataAccess
         Dim s_sql As String
         Dim ob_person As New AddressBook.Contact
         If s_oql = "" Then
-            s_sql = "SELECT " & ob_person.ExportAll() & "  FROM zhongyao_shouzhichu where BianHao=@BianHao;"
+            s_sql = "SELECT " & ob_person.ExportAll() & "  FROM zhongyao_shouzhichu where BianHao like @BianHao;"
         Else
-            s_sql = "SELECT " & s_oql & "  FROM zhongyao_shouzhichu where BianHao=@BianHao;"
+            s_sql = "SELECT " & s_oql & "  FROM zhongyao_shouzhichu where BianHao like @BianHao;"
         End If
-        Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@ID", DbType.String)}
+        Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@BianHao", DbType.String)}
         ' DirectCast needs bianhao to be a String at runtime, and any other type throws an
         ' InvalidCastException instead of being converted. When bianhao is Nothing the
         ' concatenation treats it as empty, so the value is "%%".
@@ -224,7 +226,7 @@ Class PersonDataAccess
         Else
             s_sql = "SELECT " & s_oql & "  FROM zhongyao_shouzhichu where MingCheng like @MingCheng;"
         End If
-        Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@XingMing", DbType.String)}
+        Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@MingCheng", DbType.String)}
         ' DirectCast requires a String here, and Nothing gives "%%".
         ob_arr(0).Value = "%" & DirectCast(mingcheng, String) & "%"
         Dim dt As DataTable
@@ -293,7 +295,7 @@ Class PersonDataAccess
             Next
         Next
         ob_arr = list1.ToArray()
-        s_sql &= s_where
+        s_sql = s_sql.TrimEnd(";"c) & s_where
         ob_op = New DataAccess.SqliteDatabase
         Return ob_op.ExecuteDataSetWithParameters(s_sql, ob_arr).Tables(0)
     End Function
@@ -350,7 +352,7 @@ Class PersonDataAccess
             Next
         Next
         ob_arr = list1.ToArray()
-        s_sql &= s_where
+        s_sql = s_sql.TrimEnd(";"c) & s_where
         ob_op = New DataAccess.SqliteDatabase
         Return ob_op.ExecuteDataSetWithParameters(s_sql, ob_arr).Tables(0)
     End Function
@@ -367,6 +369,7 @@ Class PersonDataAccess
         ob_arr(0).Value = ID
         Dim ob_op As New DataAccess.SqliteDatabase
         Dim reader As SQLite.SQLiteDataReader = ob_op.ExecuteReader2(s_sql, ob_arr)
+        Try
         If reader.Read() Then
             ob_person.ID = CLng(reader.GetValue(0))
             ob_person.XingMing = CStr(reader.GetValue(1))
@@ -380,6 +383,9 @@ Class PersonDataAccess
         End If
         reader.Close()
         Return ob_person
+        Finally
+            reader.Close()
+        End Try
     End Function
     ''' <summary>
     ''' Only the first column of the first row of the qjg(34864) query is read, as a count. True
@@ -410,14 +416,14 @@ Class PersonDataAccess
     ''' </summary>
     Public Shared Function AddPersonGetId(ByVal person As Object) As Long
         Dim s_sql As String
-        s_sql = "insert into zhongyao_shouzhichu(XingMing,DiZhi,DianHua,NianLing,TianJiaRiQi,BeiZhu,BianHao,MingCheng,LeiBie_ID,LeiXing_ID,Decimal1,Varchar1,Int1,DateTime1,Text1,ZhiNan_ID)" & _
-                "values(@XingMing,@DiZhi,@DianHua,@NianLing,@TianJiaRiQi,@BeiZhu,@BianHao,@MingCheng,@LeiBie_ID,@LeiXing_ID,@Decimal1,@Varchar1,@Int1,@DateTime1,@Text1,@ZhiNan_ID);"
+        s_sql = "insert into zhongyao_shouzhichu(XingMing,DiZhi,DianHua,NianLing,TianJiaRiQi,BeiZhu)" & _
+                "values(@XingMing,@DiZhi,@DianHua,@NianLing,@TianJiaRiQi,@BeiZhu);select last_insert_rowid();"
         Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@XingMing", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@MingCheng", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@LeiBie_ID", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@LeiXing_ID", DbType.Int32), _
-                                                  New SQLite.SQLiteParameter("@DateTime1", DbType.DateTime), _
-                                          New SQLite.SQLiteParameter("@Text1", DbType.String)}
+                                                  New SQLite.SQLiteParameter("@DiZhi", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@DianHua", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@NianLing", DbType.Int32), _
+                                                  New SQLite.SQLiteParameter("@TianJiaRiQi", DbType.DateTime), _
+                                          New SQLite.SQLiteParameter("@BeiZhu", DbType.String)}
         ob_arr(0).Value = DirectCast(person, AddressBook.Contact).XingMing
         ob_arr(1).Value = DirectCast(person, AddressBook.Contact).DiZhi
         ob_arr(2).Value = DirectCast(person, AddressBook.Contact).DianHua
@@ -475,14 +481,14 @@ Class PersonDataAccess
     ''' AddressBook.Contact.
     ''' </summary>
     Public Shared Function AddPerson(ByVal person As Object) As Boolean
-        Dim s_sql As String = "insert into zhongyao_shouzhichu(XingMing,DiZhi,DianHua,NianLing,TianJiaRiQi,BeiZhu,BianHao,MingCheng,LeiBie_ID,LeiXing_ID,Decimal1,Varchar1,Int1,DateTime1,Text1,ZhiNan_ID)" & _
-                "values(@XingMing,@DiZhi,@DianHua,@NianLing,@TianJiaRiQi,@BeiZhu,@BianHao,@MingCheng,@LeiBie_ID,@LeiXing_ID,@Decimal1,@Varchar1,@Int1,@DateTime1,@Text1,@ZhiNan_ID);"
+        Dim s_sql As String = "insert into zhongyao_shouzhichu(XingMing,DiZhi,DianHua,NianLing,TianJiaRiQi,BeiZhu)" & _
+                "values(@XingMing,@DiZhi,@DianHua,@NianLing,@TianJiaRiQi,@BeiZhu);"
         Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@XingMing", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@MingCheng", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@LeiBie_ID", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@LeiXing_ID", DbType.Int32), _
-                                                  New SQLite.SQLiteParameter("@DateTime1", DbType.DateTime), _
-                                          New SQLite.SQLiteParameter("@Text1", DbType.String)}
+                                                  New SQLite.SQLiteParameter("@DiZhi", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@DianHua", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@NianLing", DbType.Int32), _
+                                                  New SQLite.SQLiteParameter("@TianJiaRiQi", DbType.DateTime), _
+                                          New SQLite.SQLiteParameter("@BeiZhu", DbType.String)}
         ob_arr(0).Value = DirectCast(person, AddressBook.Contact).XingMing
         ob_arr(1).Value = DirectCast(person, AddressBook.Contact).DiZhi
         ob_arr(2).Value = DirectCast(person, AddressBook.Contact).DianHua
@@ -507,6 +513,7 @@ Class PersonDataAccess
         ob_arr(0).Value = ID
         Dim ob_op As New DataAccess.SqliteDatabase
         Dim reader As SQLite.SQLiteDataReader = ob_op.ExecuteReader2(s_sql, ob_arr)
+        Try
         ' SetValue needs a value that fits the property type. A NULL column comes back as DBNull,
         ' which cannot be assigned to a typed property, so SetValue throws.
         If reader.Read() Then
@@ -523,6 +530,9 @@ Class PersonDataAccess
         End If
         reader.Close()
         Return ob_person
+        Finally
+            reader.Close()
+        End Try
     End Function
 
     ''' <summary>
