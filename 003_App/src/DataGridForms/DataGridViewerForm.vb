@@ -37,7 +37,10 @@ Class DataGridViewerForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-
+        If e.Error IsNot Nothing Then
+            Dim err As New CyteRo.MsgBoxErr("错误", e.Error.Message)
+            err.ShowDialog()
+        End If
     End Sub
 
     Private Sub BsButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BsButton1.Click
@@ -54,14 +57,15 @@ Class DataGridViewerForm
             receipt = ReportQueries.ReadRecord(receipt.ID)
 
             ' Only a positive ID opens the edit dialog. Any exception, including having no current
-            ' cell, leaves the dialog unopened.
+            ' cell, leaves the dialog unopened and is shown.
             Dim found As Boolean = receipt.ID > 0
             If found = True Then
                 Dim editForm As New RecordEditForm(receipt, False)
                 editForm.ShowDialog()
             End If
         Catch ex As Exception
-
+            Dim err As New CyteRo.MsgBoxErr("错误", ex.Message)
+            err.ShowDialog()
         End Try
 
 
