@@ -114,8 +114,8 @@ Partial Class DatabaseSettingsForm
 
     Public Function BuildConnectionString() As String
         Dim filePath As String = txtServer.Text.Trim
-        If BsCheckBox1.Checked Then
-            ' In standalone mode the stored path is treated as relative to the program folder.
+        If BsCheckBox1.Checked AndAlso Not System.IO.Path.IsPathRooted(filePath) Then
+            ' In standalone mode a relative stored path is treated as relative to the program folder.
             filePath = Application.StartupPath & IO.Path.DirectorySeparatorChar & filePath
         End If
         Dim result As String = "Data Source=" & filePath & ";"
