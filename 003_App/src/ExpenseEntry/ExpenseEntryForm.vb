@@ -55,13 +55,25 @@ Class ExpenseEntryForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim MG3 As New CyteRo.MsgBoxErr("发生错误", e.Error.Message)
+            MG3.ShowDialog()
+            DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
         BindM(MyDaMx)
     End Sub
 
     Private Sub BsButton5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BsButton5.Click
+        If BackgroundWorker1.IsBusy Then Exit Sub
         ' Id 0 means no stored record; this dialog only updates, so it reports failure.
         If MyDaMx.Id <> 0 Then
             '修改
+            If Not IsNumeric(BsTextBox6.Text) Then
+                Dim MG4 As New CyteRo.MsgBoxErr("发生错误", "金额格式不正确！")
+                MG4.ShowDialog()
+                Exit Sub
+            End If
             CopyM()
             Dim BuCunZai = Not ExpenseTracker.ExpenseDataAccess.RecordExistsById(MyDaMx.Id)
             If BuCunZai Then
