@@ -72,6 +72,12 @@ Friend Class ExpenseEntryForm
     ''' here.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim err As New CyteRo.MsgBoxErr("发生错误", e.Error.Message)
+            err.ShowDialog()
+            Me.DialogResult = System.Windows.Forms.DialogResult.No
+            Return
+        End If
         SetModelToCtrl(CType(_model, ExpenseReport))
         
     End Sub
