@@ -39,19 +39,19 @@ Namespace ExpenseTracker
             db = New SqliteDatabase
             Try
                 Dim total As Decimal
-                ' Convert.ToDecimal throws on DBNull, and the catch turns that and any other
-                ' failure into 0. An empty range, an unknown category and a database error
-                ' therefore all look like a zero total.
+                ' Convert.ToDecimal throws on DBNull, and the catch turns that into 0. An empty
+                ' range and an unknown category therefore look like a zero total. Other errors
+                ' reach the caller.
                 total = Convert.ToDecimal(db.ExecuteScalar2(sql, parameters))
                 Return total
-            Catch ex As Exception
+            Catch ex As InvalidCastException
                 Return 0
             End Try
         End Function
 
         ''' <summary>
-        ''' Returns the total for one category within the date range. It returns 0 on any failure,
-        ''' like SumAmountBetween.
+        ''' Returns the total for one category within the date range. It returns 0 when there is
+        ''' nothing to sum, like SumAmountBetween.
         ''' </summary>
         Public Shared Function SumAmountByItemBetween(ByVal startDate As DateTime, ByVal endDate As DateTime, ByVal category As Object) As Decimal
             Dim sql As String
@@ -72,14 +72,14 @@ Namespace ExpenseTracker
                 Dim total As Decimal
                 total = Convert.ToDecimal(db.ExecuteScalar2(sql, parameters))
                 Return total
-            Catch ex As Exception
+            Catch ex As InvalidCastException
                 Return 0
             End Try
         End Function
 
         ''' <summary>
         ''' Returns the total for one category over all dates. It returns 0 when there is nothing to
-        ''' sum or the query fails.
+        ''' sum. Query errors reach the caller.
         ''' </summary>
         Public Shared Function SumAmountByName(ByVal category As Object) As Decimal
             Dim sql As String
@@ -95,7 +95,7 @@ Namespace ExpenseTracker
                 Dim total As Decimal
                 total = Convert.ToDecimal(db.ExecuteScalar2(sql, parameters))
                 Return total
-            Catch ex As Exception
+            Catch ex As InvalidCastException
                 Return 0
             End Try
         End Function
@@ -116,7 +116,7 @@ Namespace ExpenseTracker
             parameters(1).Value = endDate
             db = New SqliteDatabase
             ' Nothing here catches exceptions: a failed query or a non-numeric result reaches the
-            ' caller, unlike the sum methods.
+            ' caller, whereas the sum methods return 0 for a null result.
             Return Convert.ToInt64(db.ExecuteScalar2(sql, parameters))
         End Function
 
@@ -649,24 +649,29 @@ Namespace ExpenseTracker
             Dim db As New SqliteDatabase
             Dim reader As SQLiteDataReader
             reader = db.ExecuteReader2(sql, parameters)
-            Dim found As Boolean
-            found = reader.Read
-            If found Then
-                ' Column positions 0–7 are fixed. The statement from resource 12522 must select
-                ' the columns in exactly this order.
-                record.Id = CLng(reader.GetValue(0))
-                record.TianJiaRiQi = CDate(reader.GetValue(1))
-                record.FaShengRiQi = CDate(reader.GetValue(2))
-                record.XiangMuMingCheng = CStr(reader.GetValue(3))
-                record.LeiXing = CStr(reader.GetValue(4))
-                record.Amount = CDec(reader.GetValue(5))
-                record.Remark = CStr(reader.GetValue(6))
-                record.RemarkRtf = CStr(reader.GetValue(7))
+            Try
+                Dim found As Boolean
+                found = reader.Read
+                If found Then
+                    ' Column positions 0–7 are fixed. The statement from resource 12522 must select
+                    ' the columns in exactly this order.
+                    record.Id = CLng(reader.GetValue(0))
+                    record.TianJiaRiQi = CDate(reader.GetValue(1))
+                    record.FaShengRiQi = CDate(reader.GetValue(2))
+                    record.XiangMuMingCheng = CStr(reader.GetValue(3))
+                    record.LeiXing = CStr(reader.GetValue(4))
+                    record.Amount = CDec(reader.GetValue(5))
+                    record.Remark = CStr(reader.GetValue(6))
+                    record.RemarkRtf = CStr(reader.GetValue(7))
+                    reader.Close()
+                    Return record
+                Else
+                    reader.Close()
+                End If
+            Catch ex As Exception
                 reader.Close()
-                Return record
-            Else
-                reader.Close()
-            End If
+                Throw
+            End Try
             Return record
         End Function
 
@@ -868,22 +873,27 @@ Namespace ExpenseTracker
             Dim db As New SqliteDatabase
             Dim reader As SQLiteDataReader
             reader = db.ExecuteReader2(sql, parameters)
-            If reader.Read Then
-                Dim index As Integer
-                index = 0
-                ' Reader column i is assigned to the i-th entry of Records. BuildKeyedText must
-                ' therefore emit the columns in the same order as Records.
-                For Each column As Hashtable In record.Records.ToArray
-                    ' SetValue receives the raw reader value. A DBNull, or a type the property
-                    ' can't accept, makes SetValue throw.
-                    recordType.GetProperty(column(ResourceStrings.GetString(3318)).ToString).SetValue(record, reader.GetValue(index), Nothing)
-                    index += 1
-                Next
+            Try
+                If reader.Read Then
+                    Dim index As Integer
+                    index = 0
+                    ' Reader column i is assigned to the i-th entry of Records. BuildKeyedText must
+                    ' therefore emit the columns in the same order as Records.
+                    For Each column As Hashtable In record.Records.ToArray
+                        ' SetValue receives the raw reader value. A DBNull, or a type the property
+                        ' can't accept, makes SetValue throw.
+                        recordType.GetProperty(column(ResourceStrings.GetString(3318)).ToString).SetValue(record, reader.GetValue(index), Nothing)
+                        index += 1
+                    Next
+                    reader.Close()
+                    Return record
+                Else
+                    reader.Close()
+                End If
+            Catch ex As Exception
                 reader.Close()
-                Return record
-            Else
-                reader.Close()
-            End If
+                Throw
+            End Try
             Return record
         End Function
 
