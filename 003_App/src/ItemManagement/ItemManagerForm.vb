@@ -35,10 +35,11 @@ Namespace ItemManagement
         ''' the new table here. An empty table leaves the tree as it is.
         ''' </summary>
         Private Sub DataLoadCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-            If ds.Rows.Count > 0 Then
+            If e.Error Is Nothing AndAlso ds.Rows.Count > 0 Then
                 Dim items As New List(Of ProjectRecord)
                 For i As Integer = 0 To ds.Rows.Count - 1
                     Dim item As New ProjectRecord
+                    ' If a conversion throws, the row is left out.
                     Try
                         For j As Integer = 0 To ds.Columns.Count - 1
                             Dim columnName As String = ds.Columns(j).ColumnName
@@ -62,11 +63,9 @@ Namespace ItemManagement
                                 End If
                             Next
                         Next
+                        items.Add(item)
                     Catch ex As Exception
                     End Try
-                    ' If a conversion throws, the row is still added, with only the properties set
-                    ' before the failure.
-                    items.Add(item)
                 Next
                 LoadRows(items)
             End If
@@ -75,6 +74,10 @@ Namespace ItemManagement
             Next
             If progressDialog IsNot Nothing AndAlso Not progressDialog.IsDisposed Then
                 progressDialog.ForceClose()
+            End If
+            If e.Error IsNot Nothing Then
+                Dim err As New MsgBoxErr(ResourceStrings.qjg(1880), e.Error.Message)
+                err.ShowDialog()
             End If
         End Sub
 
@@ -112,9 +115,9 @@ Namespace ItemManagement
                 Dim id As Integer = CInt(child.Tag)
                 Dim record As ProjectRecord = nodes.FirstOrDefault(Function(x) x.RecordId = id)
                 If record IsNot Nothing AndAlso record.ShangJiBianHao <> 0 Then
-                    ' Every nonzero parent id left at the top level must be in nodeMap, or this
-                    ' indexer throws.
-                    Dim parent As Node = nodeMap(CInt(record.ShangJiBianHao))
+                    ' A parent id that is not in nodeMap leaves the node at the top level.
+                    Dim parent As Node = Nothing
+                    nodeMap.TryGetValue(CInt(record.ShangJiBianHao), parent)
                     If parent IsNot Nothing Then
                         TreeListView1.Nodes.Remove(child)
                         parent.Nodes.Add(child)
@@ -205,12 +208,14 @@ Namespace ItemManagement
         End Sub
 
         Private Sub MoveUpClick(sender As Object, e As EventArgs) Handles ToolStripButton4.Click, 上移ToolStripMenuItem.Click
+            Dim began As Boolean = False
             Try
                 Dim tmp As Node = TreeListView1.FocusedNode
                 If tmp IsNot Nothing AndAlso tmp.Owner IsNot Nothing Then
                     Dim prev As Node = tmp.PrevSibling
                     If prev IsNot Nothing Then
                         TreeListView1.BeginUpdate()
+                        began = True
                         Dim current As New ProjectRecord
                         Dim other As New ProjectRecord
                         ' Both records are read before either update, so each one receives the
@@ -219,39 +224,65 @@ Namespace ItemManagement
                         current = SqliteDataAccess.CreateProjectFromMap(CInt(tmp.Tag.ToString()))
                         other = SqliteDataAccess.CreateProjectFromMap(CInt(prev.Tag.ToString()))
                         SqliteDataAccess.UpdateParentLink(current.RecordId, other.SortOrder)
-                        SqliteDataAccess.UpdateParentLink(other.RecordId, current.SortOrder)
+                        Try
+                            SqliteDataAccess.UpdateParentLink(other.RecordId, current.SortOrder)
+                        Catch
+                            SqliteDataAccess.UpdateParentLink(current.RecordId, current.SortOrder)
+                            Throw
+                        End Try
                         ' The tree swap mirrors the database swap. The previous sibling is
                         ' reinserted after the focused node.
                         prev.Owner.Remove(prev)
                         tmp.Owner.InsertAfter(prev, tmp)
                         TreeListView1.EndUpdate()
+                        began = False
                     End If
                 End If
             Catch ex As Exception
+                Dim err As New MsgBoxErr(ResourceStrings.qjg(1880), ex.Message)
+                err.ShowDialog()
+            Finally
+                If began Then
+                    TreeListView1.EndUpdate()
+                End If
             End Try
         End Sub
 
         Private Sub MoveDownClick(sender As Object, e As EventArgs) Handles ToolStripButton5.Click, 下移ToolStripMenuItem.Click
+            Dim began As Boolean = False
             Try
                 Dim tmp As Node = TreeListView1.FocusedNode
                 If tmp IsNot Nothing AndAlso tmp.Owner IsNot Nothing Then
                     Dim nextNode As Node = tmp.NextSibling
                     If nextNode IsNot Nothing Then
                         TreeListView1.BeginUpdate()
+                        began = True
                         Dim current As New ProjectRecord
                         Dim other As New ProjectRecord
                         current = SqliteDataAccess.CreateProjectFromMap(CInt(tmp.Tag.ToString()))
                         other = SqliteDataAccess.CreateProjectFromMap(CInt(nextNode.Tag.ToString()))
                         SqliteDataAccess.UpdateParentLink(current.RecordId, other.SortOrder)
-                        SqliteDataAccess.UpdateParentLink(other.RecordId, current.SortOrder)
+                        Try
+                            SqliteDataAccess.UpdateParentLink(other.RecordId, current.SortOrder)
+                        Catch
+                            SqliteDataAccess.UpdateParentLink(current.RecordId, current.SortOrder)
+                            Throw
+                        End Try
                         ' The focused node is reinserted after its next sibling, mirroring the
                         ' SortOrder exchange above.
                         tmp.Owner.Remove(tmp)
                         nextNode.Owner.InsertAfter(tmp, nextNode)
                         TreeListView1.EndUpdate()
+                        began = False
                     End If
                 End If
             Catch ex As Exception
+                Dim err As New MsgBoxErr(ResourceStrings.qjg(1880), ex.Message)
+                err.ShowDialog()
+            Finally
+                If began Then
+                    TreeListView1.EndUpdate()
+                End If
             End Try
         End Sub
 
