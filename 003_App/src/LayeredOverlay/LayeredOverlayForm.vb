@@ -121,6 +121,7 @@ Partial Friend Class LayeredOverlayForm
         graphic.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         graphic.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighQuality
         CyteRo.BSCGWin.ImageDrawRect.DrawRect(graphic, CType(Global.Resources.LocalizedResources.GetBitmap166(), Bitmap), Me.ClientRectangle, Rectangle.FromLTRB(srcRect.X, srcRect.Y, srcRect.Width, srcRect.Height), 1, 1)
+        graphic.Dispose()
 
         ' Per-pixel blending needs a bitmap with an alpha channel. New Bitmap(w, h) defaults to
         ' 32bpp ARGB.
@@ -163,6 +164,7 @@ Partial Friend Class LayeredOverlayForm
 
             CyteRo.BSCGWin.Win32.ReleaseDC(IntPtr.Zero, screenDC)
             CyteRo.BSCGWin.Win32.DeleteDC(memDc)
+            bitmap.Dispose()
         End Try
     End Sub
 
