@@ -28,11 +28,10 @@ Friend Class LedgerQueries
         params(3).Value = FeiLeiDaiMa
         Dim bx As New SqliteDatabase
         Try
-            ' Any exception is returned as 0, including the InvalidCastException Convert.ToDecimal
-            ' raises on a DBNull result, so callers cannot tell a failed query or an empty result
-            ' from a real zero total. Convert.ToDecimal(Nothing) is also 0.
+            ' The InvalidCastException Convert.ToDecimal raises on a DBNull result (nothing to sum)
+            ' is returned as 0, as is Nothing. A failed query reaches the caller.
             Return Convert.ToDecimal(bx.ExecuteScalar2(sql, params))
-        Catch ex As Exception
+        Catch ex As InvalidCastException
             Return 0
         End Try
     End Function
@@ -48,7 +47,7 @@ Friend Class LedgerQueries
         Dim bx As New SqliteDatabase
         Try
             Return Convert.ToDecimal(bx.ExecuteScalar2(sql, params))
-        Catch ex As Exception
+        Catch ex As InvalidCastException
             Return 0
         End Try
     End Function
@@ -67,7 +66,7 @@ Friend Class LedgerQueries
         Dim bx As New SqliteDatabase
         Try
             Return Convert.ToDecimal(bx.ExecuteScalar2(sql, params))
-        Catch ex As Exception
+        Catch ex As InvalidCastException
             Return 0
         End Try
     End Function
@@ -521,6 +520,7 @@ Friend Class LedgerQueries
         ' Columns are read by position 0 to 9, so the statement must return them in this order.
         ' CLng, CDate, CDec and CStr throw InvalidCastException on DBNull, so any null column
         ' fails the whole load.
+        Try
         If LiuShuiobj.Read = True Then
             LiuShui.ID = CLng(LiuShuiobj.GetValue(0))
             LiuShui.TianJiaRiQi = CDate(LiuShuiobj.GetValue(1))
@@ -538,6 +538,9 @@ Friend Class LedgerQueries
             LiuShuiobj.Close()
             Return LiuShui
         End If
+        Finally
+            LiuShuiobj.Close()
+        End Try
     End Function
 
     Public Shared Function RecordExists(ByVal id As Long) As Boolean
@@ -673,6 +676,7 @@ Friend Class LedgerQueries
         params(0).Value = id
         Dim bx As New SqliteDatabase
         Dim reader As SQLiteDataReader = bx.ExecuteReader2(sql, params)
+        Try
         If reader.Read Then
             Dim index As Integer = 0
             For Each ht As Hashtable In LiuShui.Rows.ToArray
@@ -689,6 +693,9 @@ Friend Class LedgerQueries
             reader.Close()
             Return LiuShui
         End If
+        Finally
+            reader.Close()
+        End Try
     End Function
 
     ''' <summary>
