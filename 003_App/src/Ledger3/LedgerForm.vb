@@ -54,14 +54,26 @@ Partial Class LedgerForm
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
+        ' When loading failed, the balance is unknown, so saving is disabled and the failure shown.
+        If e.Error IsNot Nothing Then
+            If waitForm IsNot Nothing AndAlso Not waitForm.IsDisposed Then
+                waitForm.ForceClose()
+            End If
+            BsButton1.Enabled = False
+            BsTextBox4.Enabled = False
+            Dim errMsg As New MsgBoxErr(ResourceStrings.qjg(1880), e.Error.Message)
+            errMsg.ShowDialog()
+            Exit Sub
+        End If
+
         ' An empty table builds no tree, but the balance is still shown and the wait form still
         ' closed.
         If dtObj.Rows.Count > 0 Then
             Dim list As New List(Of ProjectRecord)
             For i As Integer = 0 To dtObj.Rows.Count - 1
                 Dim bbvb As New ProjectRecord
-                ' If any conversion throws, the rest of that row is skipped, but the partly filled
-                ' record is still added to the list.
+                ' If any conversion throws, the rest of that row is skipped, and the partly filled
+                ' record is not added to the list.
                 Try
                     Dim gg2222 As Integer = dtObj.Columns.Count - 1
                     For kk As Integer = 0 To gg2222
@@ -90,6 +102,7 @@ Partial Class LedgerForm
                         Next
                     Next
                 Catch ex As Exception
+                    Continue For
                 End Try
                 list.Add(bbvb)
             Next
