@@ -68,6 +68,18 @@ Friend Class CategoryForm
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
+        ' When loading failed, the balance is unknown, so saving is disabled and the failure shown.
+        If e.Error IsNot Nothing Then
+            If AfterEditId IsNot Nothing AndAlso Not AfterEditId.IsDisposed Then
+                AfterEditId.ForceClose()
+            End If
+            BsButton1.Enabled = False
+            BsTextBox4.Enabled = False
+            Dim errMsg As New CyteRo.MsgBoxErr(qjg(1880), e.Error.Message)
+            errMsg.ShowDialog()
+            Return
+        End If
+
 
         ' With no rows the tree stays empty, but the balance is still shown and the progress form
         ' still closed.
@@ -76,8 +88,8 @@ Friend Class CategoryForm
             Dim dlist As List(Of ProjectRecord) = New List(Of ProjectRecord)
             For i = 0 To DataTable.Rows.Count - 1
                 Dim r As ProjectRecord = New ProjectRecord
-                ' A conversion failure stops filling the remaining columns of this row, but the
-                ' partly filled record is still added.
+                ' A conversion failure stops filling the remaining columns of this row, and the
+                ' partly filled record is not added.
                 Try
                     For j = 0 To DataTable.Columns.Count - 1
                         Dim colName As String = DataTable.Columns(j).ColumnName
@@ -100,6 +112,7 @@ Friend Class CategoryForm
                         Next
                     Next
                 Catch ex As Exception
+                    Continue For
                 End Try
                 dlist.Add(r)
             Next
