@@ -62,6 +62,11 @@ Friend Class LedgerEntryForm
     End Sub
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' Raised back on the UI thread that started the worker, so the controls are filled here.
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Me.Close()
+            Return
+        End If
         RenewLable2(data)
     End Sub
 End Class
