@@ -60,6 +60,11 @@ Friend Class PaymentRecordForm
         ' is disposed and is skipped.
         If zxb Then fk.ForceClose()
 
+        If e.Error IsNot Nothing Then
+            Dim msgErr As New CyteRo.MsgBoxErr(Localization.ResourceStrings.qjg(1880), e.Error.Message)
+            msgErr.ShowDialog()
+        End If
+
     End Sub
 
     ''' <summary>
@@ -77,6 +82,11 @@ Friend Class PaymentRecordForm
         End If
 
         If zxb Then fk.ForceClose()
+
+        If e.Error IsNot Nothing Then
+            Dim msgErr As New CyteRo.MsgBoxErr(Localization.ResourceStrings.qjg(1880), e.Error.Message)
+            msgErr.ShowDialog()
+        End If
 
     End Sub
 
