@@ -352,6 +352,7 @@ Namespace Persistence
             Dim dr As SQLiteDataReader
             dr = x.ExecuteReader2(sql, sqlitePars)
 
+            Try
             If dr.Read() Then
                 ' Columns are read by position 0 to 4. CLng and CStr throw InvalidCastException on
                 ' DBNull, so a NULL in any of the five columns fails the load.
@@ -366,6 +367,9 @@ Namespace Persistence
                 dr.Close()
                 Return r
             End If
+            Finally
+                dr.Close()
+            End Try
         End Function
 
         Public Shared Function ExistsById(d As Long) As Boolean
@@ -551,6 +555,7 @@ Namespace Persistence
             Dim dr As SQLiteDataReader
             dr = x.ExecuteReader2(sql, sqlitePars)
 
+            Try
             If dr.Read() Then
                 Dim i As Integer = 0
                 For Each h As Hashtable In r.Rows.ToArray()
@@ -567,6 +572,9 @@ Namespace Persistence
                 dr.Close()
                 Return r
             End If
+            Finally
+                dr.Close()
+            End Try
         End Function
 
         Public Shared Function SaveEntity(d As Object) As Boolean
