@@ -57,6 +57,12 @@ Partial Class ProjectEditForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim er As New CyteRo.MsgBoxErr("提示", e.Error.Message)
+            er.ShowDialog()
+            DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
         ShowItem(editItem)
     End Sub
 
