@@ -98,6 +98,12 @@ Partial Class ProjectEditForm
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' Runs back on the UI thread, so the text boxes are filled here rather than in DoWork.
+        If e.Error IsNot Nothing Then
+            Dim Msg As New MsgBoxErr(GetJ(1880), e.Error.Message)
+            Msg.ShowDialog()
+            Me.DialogResult = Windows.Forms.DialogResult.No
+            Return
+        End If
         M0载入(S)
     End Sub
 
