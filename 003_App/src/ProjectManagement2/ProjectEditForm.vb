@@ -45,6 +45,12 @@ Friend Class ProjectEditForm
     End Sub
     Private Sub 任务结束(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' This runs on the UI thread, so the text boxes are filled here rather than in DoWork.
+        If e.Error IsNot Nothing Then
+            Dim LoadMsg As New CyteRo.MsgBoxErr(ResourceStrings.qjg(1880), e.Error.Message)
+            LoadMsg.ShowDialog()
+            Me.DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
         ShowData(MyData)
     End Sub
     Private Sub BsButton5_Click(sender As Object, e As EventArgs) Handles BsButton5.Click
