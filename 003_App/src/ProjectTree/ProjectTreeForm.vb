@@ -41,12 +41,11 @@ Partial Friend Class ProjectTreeForm
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' With no rows the tree stays empty, but nodes are still expanded and the progress form is
         ' still closed.
-        If _TreeListViewDatatable.Rows.Count > 0 Then
+        If e.Error Is Nothing AndAlso _TreeListViewDatatable.Rows.Count > 0 Then
             Dim ll As New List(Of ProjectRecord)
             For SRow As Integer = 0 To _TreeListViewDatatable.Rows.Count - 1
                 Dim llp As New ProjectRecord
-                ' A conversion error stops filling this record. The properties not yet set keep
-                ' their defaults, and the record is still added.
+                ' A conversion error stops filling this record, and the record is left out.
                 Try
                     For k As Integer = 0 To _TreeListViewDatatable.Columns.Count - 1
                         Dim lr As String = _TreeListViewDatatable.Columns(k).ColumnName
@@ -71,6 +70,7 @@ Partial Friend Class ProjectTreeForm
                         Next
                     Next
                 Catch ex As Exception
+                    Continue For
                 End Try
                 ll.Add(llp)
             Next
@@ -83,6 +83,10 @@ Partial Friend Class ProjectTreeForm
             If Not _ProgressForm.IsDisposed Then
                 _ProgressForm.ForceClose()
             End If
+        End If
+        If e.Error IsNot Nothing Then
+            Dim err As New MsgBoxErr(ResourceStrings.GetString(1880), e.Error.Message)
+            err.ShowDialog()
         End If
     End Sub
 
@@ -125,7 +129,8 @@ Partial Friend Class ProjectTreeForm
             Dim tagId As Integer = CInt(p.Tag)
             Dim firstm = ll.FirstOrDefault(Function(s) s.ProjectId = tagId)
             If firstm IsNot Nothing AndAlso firstm.ShangJiBianHao <> 0 Then
-                Dim n As Node = dic(CInt(firstm.ShangJiBianHao))
+                Dim n As Node = Nothing
+                dic.TryGetValue(CInt(firstm.ShangJiBianHao), n)
                 If n IsNot Nothing Then
                     TreeListView1.Nodes.Remove(p)
                     n.Nodes.Add(p)
@@ -234,6 +239,7 @@ Partial Friend Class ProjectTreeForm
                 Dim p As Boolean = pn IsNot Nothing
                 If p Then
                     TreeListView1.BeginUpdate()
+                    Try
                     Dim lm As New ProjectRecord
                     Dim nm As New ProjectRecord
                     lm = ProjectRepository.LoadProjectDetail(CInt(sn.Tag.ToString()))
@@ -248,10 +254,14 @@ Partial Friend Class ProjectTreeForm
                     ' swapped sort orders.
                     pn.Owner.Remove(pn)
                     sn.Owner.InsertAfter(pn, sn)
-                    TreeListView1.EndUpdate()
+                    Finally
+                        TreeListView1.EndUpdate()
+                    End Try
                 End If
             End If
         Catch ex As Exception
+            Dim err As New MsgBoxErr(ResourceStrings.GetString(1880), ex.Message)
+            err.ShowDialog()
         End Try
     End Sub
 
@@ -266,6 +276,7 @@ Partial Friend Class ProjectTreeForm
                 Dim p As Boolean = pn IsNot Nothing
                 If p Then
                     TreeListView1.BeginUpdate()
+                    Try
                     Dim lm As New ProjectRecord
                     Dim nm As New ProjectRecord
                     lm = ProjectRepository.LoadProjectDetail(CInt(sn.Tag.ToString()))
@@ -276,10 +287,14 @@ Partial Friend Class ProjectTreeForm
                     ' sort orders.
                     sn.Owner.Remove(sn)
                     pn.Owner.InsertAfter(sn, pn)
-                    TreeListView1.EndUpdate()
+                    Finally
+                        TreeListView1.EndUpdate()
+                    End Try
                 End If
             End If
         Catch ex As Exception
+            Dim err As New MsgBoxErr(ResourceStrings.GetString(1880), ex.Message)
+            err.ShowDialog()
         End Try
     End Sub
 
