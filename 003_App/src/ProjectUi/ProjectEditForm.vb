@@ -65,6 +65,12 @@ Class ProjectEditForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim errBox As New MsgBoxErr("提示", e.Error.Message)
+            errBox.ShowDialog()
+            DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
         shujuduqu(dw)
     End Sub
 
