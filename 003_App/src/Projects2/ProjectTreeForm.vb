@@ -28,7 +28,7 @@ Friend Class ProjectTreeForm
 
     Private Sub SetData(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         '读取全部
-        If dtNew.Rows.Count > 0 Then
+        If e.Error Is Nothing AndAlso dtNew.Rows.Count > 0 Then
             Dim tls As New List(Of ProjectData.ProjectRecord)
             For i = 0 To dtNew.Rows.Count - 1
                 Dim ql As New ProjectData.ProjectRecord
@@ -45,18 +45,17 @@ Friend Class ProjectTreeForm
                                 Dim fieldType As String = field("DataType").ToString()
                                 Select Case fieldType
                                     Case "Integer"
-                                        ' Values go through ToString first, so a DBNull becomes ""
-                                        ' and fails CInt, CDec or ToDateTime. That failure exits
-                                        ' the column loop for this row; properties set so far
-                                        ' stay, the rest keep their defaults, and the record is
-                                        ' still added.
-                                        t.GetProperty(field("PropertyName").ToString()).SetValue(ql, CInt(dtNew.Rows.Item(i).Item(filedName).ToString()), Nothing)
+                                        ' A DBNull is skipped here and the property keeps its
+                                        ' default. A value that fails CInt, CDec or ToDateTime exits
+                                        ' the column loop for this row, and the record is left
+                                        ' out.
+                                        If Not IsDBNull(dtNew.Rows.Item(i).Item(filedName)) Then t.GetProperty(field("PropertyName").ToString()).SetValue(ql, CInt(dtNew.Rows.Item(i).Item(filedName).ToString()), Nothing)
                                     Case "Decimal"
-                                        t.GetProperty(field("PropertyName").ToString()).SetValue(ql, CDec(dtNew.Rows.Item(i).Item(filedName).ToString()), Nothing)
+                                        If Not IsDBNull(dtNew.Rows.Item(i).Item(filedName)) Then t.GetProperty(field("PropertyName").ToString()).SetValue(ql, CDec(dtNew.Rows.Item(i).Item(filedName).ToString()), Nothing)
                                     Case "Date"
                                         ' Formatting to yyyy-MM-dd and parsing back drops the time
                                         ' of day, keeping midnight of the same day.
-                                        t.GetProperty(field("PropertyName").ToString()).SetValue(ql, Convert.ToDateTime(Format(Convert.ToDateTime(dtNew.Rows.Item(i).Item(filedName).ToString()), "yyyy-MM-dd")), Nothing)
+                                        If Not IsDBNull(dtNew.Rows.Item(i).Item(filedName)) Then t.GetProperty(field("PropertyName").ToString()).SetValue(ql, Convert.ToDateTime(Format(Convert.ToDateTime(dtNew.Rows.Item(i).Item(filedName).ToString()), "yyyy-MM-dd")), Nothing)
                                     Case Else
                                         t.GetProperty(field("PropertyName").ToString()).SetValue(ql, dtNew.Rows.Item(i).Item(filedName).ToString(), Nothing)
                                 End Select
@@ -64,6 +63,7 @@ Friend Class ProjectTreeForm
                         Next
                     Next
                 Catch ex As System.Exception
+                    Continue For
                 End Try
                 tls.Add(ql)
             Next
@@ -74,6 +74,10 @@ Friend Class ProjectTreeForm
         Next
         If progressForm IsNot Nothing AndAlso Not progressForm.IsDisposed Then
             progressForm.ForceClose()
+        End If
+        If e.Error IsNot Nothing Then
+            Dim err As New CyteRo.MsgBoxErr("错误", e.Error.Message)
+            err.ShowDialog()
         End If
     End Sub
 
@@ -105,8 +109,8 @@ Friend Class ProjectTreeForm
             Dim id As Integer = CInt(nd.Tag)
             Dim ql = list.FirstOrDefault(Function(t1) t1.ID = id)
             If ql IsNot Nothing AndAlso ql.ShangJiBianHao <> 0 Then
-                ' dic.Item throws when ShangJiBianHao names an ID absent from the list.
-                Dim topNode As CommonTools.Node = dic.Item(CInt(ql.ShangJiBianHao))
+                Dim topNode As CommonTools.Node = Nothing
+                dic.TryGetValue(CInt(ql.ShangJiBianHao), topNode)
                 If topNode IsNot Nothing Then
                     TreeListView1.Nodes.Remove(nd)
                     topNode.Nodes.Add(nd)
@@ -205,6 +209,7 @@ Friend Class ProjectTreeForm
                 Dim b As CommonTools.Node = nd.PrevSibling
                 If b IsNot Nothing Then
                     TreeListView1.BeginUpdate()
+                    Try
                     Dim ql0 As ProjectData.ProjectRecord = New ProjectData.ProjectRecord
                     Dim ql As ProjectData.ProjectRecord = New ProjectData.ProjectRecord
                     ql0 = CType(DataAccess2.SqlQueryHelper.LoadItemById(CInt(nd.Tag.ToString())), ProjectData.ProjectRecord)  '取到对像
@@ -217,10 +222,14 @@ Friend Class ProjectTreeForm
                     ' focused node in place.
                     b.Owner.Remove(b)
                     nd.Owner.InsertAfter(b, nd)
-                    TreeListView1.EndUpdate()
+                    Finally
+                        TreeListView1.EndUpdate()
+                    End Try
                 End If
             End If
         Catch ex As System.Exception
+            Dim err As New CyteRo.MsgBoxErr("错误", ex.Message)
+            err.ShowDialog()
         End Try
     End Sub
     '下移一层
@@ -231,6 +240,7 @@ Friend Class ProjectTreeForm
                 Dim b As CommonTools.Node = nd.NextSibling
                 If b IsNot Nothing Then
                     TreeListView1.BeginUpdate()
+                    Try
                     Dim ql0 As ProjectData.ProjectRecord = New ProjectData.ProjectRecord
                     Dim ql As ProjectData.ProjectRecord = New ProjectData.ProjectRecord
                     ql0 = CType(DataAccess2.SqlQueryHelper.LoadItemById(CInt(nd.Tag.ToString())), ProjectData.ProjectRecord)  '取到对像
@@ -239,10 +249,14 @@ Friend Class ProjectTreeForm
                     DataAccess2.SqlQueryHelper.SortSlotTaken(ql.ID, ql0.SortOrder)
                     nd.Owner.Remove(nd)
                     b.Owner.InsertAfter(nd, b)
-                    TreeListView1.EndUpdate()
+                    Finally
+                        TreeListView1.EndUpdate()
+                    End Try
                 End If
             End If
         Catch ex As System.Exception
+            Dim err As New CyteRo.MsgBoxErr("错误", ex.Message)
+            err.ShowDialog()
         End Try
     End Sub
     '全部展开
