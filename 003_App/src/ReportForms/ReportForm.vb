@@ -19,11 +19,14 @@ Partial Class ReportForm
 
     Dim dbTaBleA As New DataTable, dbTableB As New DataTable
 
+    ' True while the completed handler builds the trees; DoEvents there can deliver clicks.
+    Private isBuilding As Boolean
+
 
     Private Sub BsButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton1.Click
         ' RunWorkerAsync on a busy worker throws InvalidOperationException, so a click during a
         ' load does nothing.
-        If Not Me.BackgroundWorker1.IsBusy Then
+        If Not Me.BackgroundWorker1.IsBusy AndAlso Not isBuilding Then
             Me.TreeListView1.Nodes.Clear()
             Me.TreeListView2.Nodes.Clear()
 
@@ -58,6 +61,16 @@ Partial Class ReportForm
     End Sub
     Private Sub backgroundworker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         Dim lstNode As List(Of Projects.ProjectRecord)
+
+        isBuilding = True
+        Try
+        If e.Error IsNot Nothing Then
+            If myfrmsj IsNot Nothing AndAlso Not myfrmsj.IsDisposed() Then
+                myfrmsj.ForceClose()
+            End If
+            System.Windows.Forms.MessageBox.Show(Me, e.Error.Message)
+            Return
+        End If
 
         ' With no rows, the first list gets no items and no grand total row.
         If Me.dbTaBleA.Rows.Count > 0 Then
@@ -145,6 +158,9 @@ Partial Class ReportForm
                 myfrmsj.ForceClose()
             End If
         End If
+        Finally
+            isBuilding = False
+        End Try
     End Sub
 
 
