@@ -9,6 +9,7 @@ Class ReportForm
     ''' </summary>
     Private BackgroundWorker1_shouzhichaxun As System.Data.DataTable = New DataTable
     Private BackgroundWorker1_xianmu_ts As System.Data.DataTable = New DataTable
+    Private BackgroundWorker1_building As Boolean = False
 
     Sub New()
         ' 此调用是设计器所必需的。
@@ -51,6 +52,15 @@ Class ReportForm
     ''' table leaves that tree with no rows and no total.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            If BackgroundWorker1_LoginData IsNot Nothing AndAlso Not BackgroundWorker1_LoginData.IsDisposed Then
+                BackgroundWorker1_LoginData.ForceClose()
+            End If
+            MessageBox.Show(Me, e.Error.Message)
+            Return
+        End If
+        BackgroundWorker1_building = True
+        Try
         '统计收支主数据
         If BackgroundWorker1_shouzhichaxun.Rows.Count > 0 Then
             Dim childModels As List(Of ProjectData.ProjectRecord) = New List(Of ProjectData.ProjectRecord)
@@ -164,6 +174,9 @@ Class ReportForm
                 BackgroundWorker1_LoginData.ForceClose()
             End If
         End If
+        Finally
+            BackgroundWorker1_building = False
+        End Try
     End Sub
     Private Sub BackgroundWorker1_migong_tu(ByVal [text] As System.Data.DataTable, ByVal e As System.EventArgs)
         BackgroundWorker1_shouzhichaxun = [text]
@@ -292,8 +305,8 @@ Class ReportForm
     End Sub
     Private Sub BsButton1_Click(sender As Object, e As System.EventArgs) Handles BsButton1.Click
         ' RunWorkerAsync throws while a run is in progress, so a click is ignored while the worker
-        ' is busy.
-        If (Not BackgroundWorker1.IsBusy) Then
+        ' is busy or the trees are still being built.
+        If (Not BackgroundWorker1.IsBusy) AndAlso Not BackgroundWorker1_building Then
             TreeListView1.Nodes.Clear()
             TreeListView2.Nodes.Clear()
             If BackgroundWorker1_LoginData Is Nothing Then
