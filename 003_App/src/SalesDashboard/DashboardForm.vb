@@ -40,9 +40,11 @@ Partial Friend Class DashboardForm
     End Sub
 
     Private Sub DashboardForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Closing is always cancelled, so this instance stays alive and keeps its report callback
+        ' Closing by the user is cancelled, so this instance stays alive and keeps its report callback
         ' and worker.
-        e.Cancel = True
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub OnReport(ByVal message As String, ByVal flag As Boolean)
@@ -55,23 +57,27 @@ Partial Friend Class DashboardForm
     End Sub
 
     Private Sub BsRoundButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsRoundButton1.Click
-        Dim frm As New LedgerApp.Forms.CategoryForm()
-        frm.ShowDialog()
+        Using frm As New LedgerApp.Forms.CategoryForm()
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BsRoundButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsRoundButton2.Click
-        Dim frm As New Ledger3.LedgerForm()
-        frm.ShowDialog()
+        Using frm As New Ledger3.LedgerForm()
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BsRoundButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsRoundButton3.Click
-        Dim frm As New PaymentRecords.BsSettingsForm()
-        frm.ShowDialog()
+        Using frm As New PaymentRecords.BsSettingsForm()
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BsRoundButton4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsRoundButton4.Click
-        Dim frm As New App.Billing.MainForm()
-        frm.ShowDialog()
+        Using frm As New App.Billing.MainForm()
+            frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -109,6 +115,10 @@ Partial Friend Class DashboardForm
     ''' so controls on this form and on the main form can be set.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            System.Windows.Forms.MessageBox.Show(e.Error.Message)
+            Return
+        End If
         ' The current balance and the year totals go to the main form's status bar, not to the
         ' cards.
         My.Forms.TabDemoForm.SettingsPage.StatusLabel1.Text = currentRecord.CurrentBalance.ToString(ResourceStrings.qjg(38868))
