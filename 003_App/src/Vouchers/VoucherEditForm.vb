@@ -55,7 +55,7 @@ Friend Class VoucherEditForm
         Obj = New App.Receipts.Receipt
         Obj = Getinf()
 
-        If Obj.Amount <> 0 Then
+        If Obj.Amount > 0 Then
 
             Exists = ExpenseTracker.ExpenseDataAccess.RecordExistsById(PixelDatas.Id)
 
@@ -67,8 +67,8 @@ Friend Class VoucherEditForm
             Else
 
                 ' The new amount comes from the amount loaded with this form, not re-read from
-                ' storage. Example: 500 stored, 120 entered, 380 written. A negative entry passes
-                ' the zero check and raises the amount.
+                ' storage. Example: 500 stored, 120 entered, 380 written. Only a positive entry
+                ' reaches this point, so the amount can only go down.
                 If ExpenseTracker.ExpenseDataAccess.UpdateAmountById(PixelDatas.Amount - Obj.Amount, PixelDatas.Id) Then
                     ' The in-memory amount changes only after the write succeeds, so a failed
                     ' write leaves both values unchanged.
