@@ -40,8 +40,8 @@ Friend Class RecordEditDialog
     Private Sub BT_Determine_Click(d As Object, e As EventArgs) Handles BsButton5.Click
         Dim jiLu1 As New App.Receipts.Receipt
         jiLu1 = JiLu()
-        ' Unparsable text leaves Amount at 0 and is rejected here; negative values pass.
-        Dim youJinE As Boolean = jiLu1.Amount <> 0
+        ' Unparsable text leaves Amount at 0 and is rejected here, as are negative values.
+        Dim youJinE As Boolean = jiLu1.Amount > 0
         If youJinE = False Then
             Dim msg0 As New CyteRo.MsgBoxErr("错误", Localization.ResourceStrings.qjg(1928))
             msg0.ShowDialog()
