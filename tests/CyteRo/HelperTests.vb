@@ -45,6 +45,27 @@ Public Class HelperTests
     End Sub
 
     <Fact>
+    Public Sub BSCSyntax_KeepsTextLongerThanOneChunk()
+        Dim text As String = String.Join(vbLf, Enumerable.Repeat("Dim total As Integer = 1", 400))
+        Using box As New RichTextBox With {.Text = text}
+            Call New BSCodeSyntax.BSCSyntax().HighLightRichEdit(box)
+            Assert.Equal(text, box.Text.TrimEnd())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextEdit_TakesNothingAndKeepsMoneyNumeric()
+        Using box As New TextEdit()
+            box.Text = Nothing
+            Assert.Equal("", box.Text)
+            box.InputType = TextEdit.EditType.BSCurrency
+            box.Text = "12.5"
+            box.Text = "abc"
+            Assert.Equal("12.5", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BSMusic_PlaysBothSounds()
         Assert.True(BSMusic.Trueduang())
         Assert.True(BSMusic.Errorduang())
