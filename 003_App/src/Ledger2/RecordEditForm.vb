@@ -61,6 +61,11 @@ Friend Class RecordEditForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Me.Close()
+            Return
+        End If
         初始化数据(vec)
     End Sub
 
