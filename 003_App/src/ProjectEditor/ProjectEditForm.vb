@@ -82,6 +82,12 @@ Friend Class ProjectEditForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim msg As New MsgBoxErr("提示", e.Error.Message)
+            msg.ShowDialog()
+            Me.DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
         With Me
             .init_GUI()
         End With
