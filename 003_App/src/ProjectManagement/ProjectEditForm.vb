@@ -45,6 +45,12 @@ Class ProjectEditForm
         FSDk = App.Data2.SqliteDataAccess.ReadProject(CInt(FSDk.RecordId))
     End Sub
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim mmm As New CyteRo.MsgBoxErr(Localization.ResourceStrings.qjg(1880), e.Error.Message)
+            mmm.ShowDialog()
+            Me.DialogResult = Windows.Forms.DialogResult.No
+            Exit Sub
+        End If
         qdQXM(FSDk)
     End Sub
 
