@@ -47,6 +47,12 @@ Partial Class ProjectEditForm
         mProject = ProjectRepository.GetProjectById(CInt(mProject.ProjectId))
     End Sub
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Dim Msgee As New CyteRo.MsgBoxErr("错误", e.Error.Message)
+            Msgee.ShowDialog()
+            Me.DialogResult = DialogResult.No
+            Exit Sub
+        End If
         ShowRecord(mProject)
     End Sub
     Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles BsButton5.Click
