@@ -19,7 +19,7 @@ Friend Module FormDriver
 
     ''' <summary>
     ''' Shows the form as the program does and waits for the load its worker runs; returns the
-    ''' error that load ended with.
+    ''' error that load ended with. A dialog that shows that error is closed.
     ''' </summary>
     Function ShowAndLoad(f As Form) As Exception
         Dim worker = Part(Of BackgroundWorker)(f, "BackgroundWorker1")
@@ -35,7 +35,7 @@ Friend Module FormDriver
         AddHandler Application.ThreadException, drop
         Try
             f.Show()
-            PumpUntil(Function() finished)
+            DialogsOpenedBy(Sub() PumpUntil(Function() finished))
         Finally
             RemoveHandler Application.ThreadException, drop
         End Try

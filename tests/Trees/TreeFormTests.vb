@@ -122,7 +122,7 @@ Public Class TreeFormTests
             Assert.Empty(Tree(f).Nodes)
             Assert.Null(Tree(f).FocusedNode)
             Assert.True(worker.IsBusy)
-            PumpUntil(Function() Not worker.IsBusy)
+            DialogsOpenedBy(Sub() PumpUntil(Function() Not worker.IsBusy))
         End Using
     End Sub
 End Class
