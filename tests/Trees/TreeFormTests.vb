@@ -79,7 +79,7 @@ Public Class TreeFormTests
     Public Sub MoveUp_KeepsTheOrderWhenTheSortOrdersCannotBeSwapped(formType As Type)
         Using f = Open(formType)
             Tree(f).FocusedNode = Seed(f)(3)
-            Click(f, "ToolStripButton4")
+            Assert.Single(DialogsOpenedBy(Sub() Click(f, "ToolStripButton4")))
             Assert.Equal("1(2,3(4)),5", Shape(Tree(f).Nodes))
         End Using
     End Sub
@@ -88,7 +88,7 @@ Public Class TreeFormTests
     Public Sub MoveDown_KeepsTheOrderWhenTheSortOrdersCannotBeSwapped(formType As Type)
         Using f = Open(formType)
             Tree(f).FocusedNode = Seed(f)(2)
-            Click(f, "ToolStripButton5")
+            Assert.Single(DialogsOpenedBy(Sub() Click(f, "ToolStripButton5")))
             Assert.Equal("1(2,3(4)),5", Shape(Tree(f).Nodes))
         End Using
     End Sub
