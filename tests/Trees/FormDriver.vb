@@ -19,7 +19,7 @@ Friend Module FormDriver
 
     ''' <summary>
     ''' Shows the form as the program does and waits for the load its worker runs; returns the
-    ''' error that load ended with. A dialog that shows that error is closed.
+    ''' error that load ended with.
     ''' </summary>
     Function ShowAndLoad(f As Form) As Exception
         Dim worker = Part(Of BackgroundWorker)(f, "BackgroundWorker1")
@@ -34,8 +34,11 @@ Friend Module FormDriver
         Dim drop As Threading.ThreadExceptionEventHandler = Sub(s, e) Return
         AddHandler Application.ThreadException, drop
         Try
-            f.Show()
-            DialogsOpenedBy(Sub() PumpUntil(Function() finished))
+            ' A form shows the error its load ended with in a modal box, which is closed here.
+            DialogsOpenedBy(Sub()
+                                f.Show()
+                                PumpUntil(Function() finished)
+                            End Sub)
         Finally
             RemoveHandler Application.ThreadException, drop
         End Try
