@@ -13,4 +13,14 @@ Public Class DatabaseSettingsTests
         Assert.True(IO.File.Exists(file))
         IO.File.Delete(file)
     End Sub
+
+    <Fact>
+    Public Sub StandaloneMode_KeepsAnAbsolutePathAsChosen()
+        Dim file = Path.Combine(Path.GetTempPath(), "chosen.db")
+        Using f As New DatabaseConfig.DatabaseSettingsForm()
+            f.txtServer.Text = file
+            f.BsCheckBox1.Checked = True
+            Assert.Equal("Data Source=" & file & ";", f.BuildConnectionString())
+        End Using
+    End Sub
 End Class
