@@ -33,8 +33,7 @@ Partial Friend Class BsSettingsForm
             Dim records As New List(Of Projects.ProjectRecord)
             For i As Integer = 0 To CInt(_gridTable.Rows.Count) - 1
                 Dim record As New Projects.ProjectRecord
-                ' If a conversion throws, the record is still added, keeping only the properties
-                ' set before the failure.
+                ' If a conversion throws, the record is left out.
                 Try
                     For j As Integer = 0 To CInt(_gridTable.Columns.Count) - 1
                         Dim columnName As String = _gridTable.Columns(j).ColumnName
@@ -59,6 +58,7 @@ Partial Friend Class BsSettingsForm
                         Next
                     Next
                 Catch ex As Exception
+                    Continue For
                 End Try
                 records.Add(record)
             Next
