@@ -57,6 +57,10 @@ Friend Class RegistrationForm
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' Runs after the load finishes, so the boxes are filled here.
+        If e.Error IsNot Nothing Then
+            Dim mb As New MsgBoxErr("系统提示", e.Error.Message)
+            mb.ShowDialog()
+        End If
         RetrunValue(GV)
     End Sub
     Private Sub RunButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles BsButton5.Click
