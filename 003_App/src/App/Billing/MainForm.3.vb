@@ -187,6 +187,10 @@ Namespace App.Billing
                     _currentSelection.ForceClose()
                 End If
             End If
+            If e.Error IsNot Nothing Then
+                Dim failed As New CyteRo.MsgBoxErr(Localization.ResourceStrings.GetString(1880), e.Error.Message)
+                failed.ShowDialog()
+            End If
         End Sub
 
         Private Sub OnTableLoaded(ByVal d As System.Data.DataTable, ByVal e As System.EventArgs)
