@@ -191,6 +191,10 @@ Namespace PaymentRecords
                     _currentSelection.ForceClose()
                 End If
             End If
+            If e.Error IsNot Nothing Then
+                Dim failed As New CyteRo.MsgBoxErr(Localization.ResourceStrings.qjg(1880), e.Error.Message)
+                failed.ShowDialog()
+            End If
         End Sub
 
         Private Sub OnDataSourceChanged(ByVal table As DataTable, ByVal e As EventArgs)
