@@ -44,7 +44,8 @@ Public Class RecordListsTests
                 Dim progress = CType(GetType(App.Export.ExportForm).GetField("MM1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ProgressDialogs.ProgressForm)
                 Assert.True(progress.Visible)
                 Assert.Same(f, progress.Owner)
-                FormDriver.PumpUntil(Function() Not f.BackgroundWorker2.IsBusy AndAlso progress.IsDisposed)
+                ' The search stops at the hidden connection and shows that error.
+                Assert.IsType(Of CyteRo.MsgBoxErr)(Assert.Single(FormDriver.DialogsOpenedBy(Sub() FormDriver.PumpUntil(Function() Not f.BackgroundWorker2.IsBusy AndAlso progress.IsDisposed))))
                 Assert.True(progress.IsDisposed)
             Finally
                 RemoveHandler Application.ThreadException, drop
