@@ -54,6 +54,10 @@ Namespace BRARORIA.CustomPanel
 
         MyBase.OnControlAdded(e)
     End Sub
+    Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
+        RemoveHandler e.Control.MouseLeave, AddressOf SubControlLeave
+        MyBase.OnControlRemoved(e)
+    End Sub
     ''' <summary>
     ''' Runs for MouseLeave from any child. It only forwards when the cursor has really left the
     ''' panel's screen rectangle, so moving from a child back over the panel does not count as
@@ -101,7 +105,9 @@ Namespace BRARORIA.CustomPanel
         If Me.Region IsNot Nothing Then
             Me.Region.Dispose()
         End If
-        Me.Region = New Region(roundRect.ToGraphicsBezierPath())
+        Using path As GraphicsPath = roundRect.ToGraphicsBezierPath()
+            Me.Region = New Region(path)
+        End Using
     End Sub
 
     Private mControlState As EnumControlState
@@ -116,10 +122,17 @@ Namespace BRARORIA.CustomPanel
     End Property
     Private mTime As New Timer '添加虚线计时器
     Private mTime2 As New Timer '添加颜色计时器
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            mTime.Dispose()
+            mTime2.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
     ''' <summary>
-    ''' The rotation timer is only started or stopped while BSRotateColor is True at the moment of
-    ''' the state change. Leaving HeightLight also resets the angle to 0 so the next fill starts
-    ''' unrotated.
+    ''' The rotation timer is only started while BSRotateColor is True at the moment of the state
+    ''' change; leaving HeightLight stops it even if BSRotateColor was turned off meanwhile, and
+    ''' resets the angle to 0 so the next fill starts unrotated.
     ''' </summary>
     <Category("custom"), Browsable(False), Description("控件处于状态")> Private Property BSmControlState As EnumControlState
         Get
@@ -132,7 +145,7 @@ Namespace BRARORIA.CustomPanel
                     mTime2.Start()
                 End If
             Else
-                If mRotateColor Then
+                If mRotateColor OrElse mTime2.Enabled Then
                     mTime2.Stop()
                     mAngleValue = 0
                 End If
@@ -800,9 +813,8 @@ Namespace BRARORIA.CustomPanel
                 ' 如果有设置图标就先加载图标
 
                 Dim rect2 As New Rectangle(mMargin, (mminHight - mImageSize.Height) / 2, mImageSize.Width, mImageSize.Height)
-                ' The source rectangle is 0,0 at BSImageSize in pixels. An image larger than that
-                ' is cropped from its top-left corner, not scaled down.
-                g.DrawImage(mImage, rect2, 0, 0, mImageSize.Width, mImageSize.Height, GraphicsUnit.Pixel)
+                ' The whole image is drawn, scaled to BSImageSize.
+                g.DrawImage(mImage, rect2)
                 '正常显示文字，将X轴向右移动
                 rect1.Offset(mMargin + mImageSize.Width + mMargin, 0)
                 ' Text starts after margin, icon and margin again. With the defaults that is
