@@ -44,6 +44,39 @@ Public Class HelperTests
         End Using
     End Sub
 
+    Private Class KeyButton
+        Inherits BRARORIA.CustomButton.BSButton
+        Public Sub PressSpace()
+            OnKeyDown(New KeyEventArgs(Keys.Space))
+            OnKeyUp(New KeyEventArgs(Keys.Space))
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub BSButton_SpaceRaisesClickOnce()
+        Using button As New KeyButton
+            Dim clicks As Integer = 0
+            AddHandler button.Click, Sub() clicks += 1
+            button.PressSpace()
+            Assert.Equal(1, clicks)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BSDataGridView_ReverseSelectChecksUnsetBoxes_AndDeleteEnablesTheGridAfterAFailure()
+        Dim table As New DataTable
+        table.Columns.Add("ID")
+        table.Rows.Add("7")
+        Using grid As New BRARORIA.CustomDataGridView.BSDataGridView With {.BSShowCheck = True, .BindingContext = New BindingContext}
+            grid.BSAddSetData(table)
+            grid.BSReverseSelect()
+            Assert.Equal(True, grid.Rows(0).Cells("cb_check").Value)
+            AddHandler grid.BSDeleteID, Sub(id As Long, index As Integer) Throw New InvalidOperationException("delete failed")
+            Assert.Throws(Of InvalidOperationException)(Sub() grid.BSDelete())
+            Assert.True(grid.Enabled)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub BSCSyntax_KeepsTextLongerThanOneChunk()
         Dim text As String = String.Join(vbLf, Enumerable.Repeat("Dim total As Integer = 1", 400))
