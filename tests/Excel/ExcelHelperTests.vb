@@ -40,6 +40,7 @@ Public Class ExcelHelperTests
     <Theory>
     <InlineData(".xls")>
     <InlineData(".xlsx")>
+    <InlineData(".XLSX")>
     Public Sub OutExcelToFile_WritesHeaderAndRowsAsText(extension As String)
         Dim table As New DataTable
         table.Columns.Add("名称")
