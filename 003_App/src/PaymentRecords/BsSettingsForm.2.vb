@@ -74,11 +74,11 @@ Namespace PaymentRecords
             Return record
         End Function
 
-        Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton1.Click
+        Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton1.Click
             RefreshView()
         End Sub
 
-        Private Sub OnRefreshKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox4.BSDownEnter
+        Private Sub OnSaveEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox4.BSDownEnter
             RefreshView()
         End Sub
 
@@ -142,15 +142,15 @@ Namespace PaymentRecords
         ''' Each option checkbox stores one of two resource values under the same section, each
         ''' under its own key.
         ''' </summary>
-        Private Sub OnFirstSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox1.Click
+        Private Sub OnKeepItemClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox1.Click
             CyteRo.BSini.WriteINI(Localization.ResourceStrings.qjg(3222), Localization.ResourceStrings.qjg(14754), CStr(IIf(BsCheckBox1.Checked, Localization.ResourceStrings.qjg(3260), Localization.ResourceStrings.qjg(3546))))
         End Sub
 
-        Private Sub OnSecondSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox2.Click
+        Private Sub OnConfirmBeforeSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox2.Click
             CyteRo.BSini.WriteINI(Localization.ResourceStrings.qjg(3222), Localization.ResourceStrings.qjg(14776), CStr(IIf(BsCheckBox2.Checked, Localization.ResourceStrings.qjg(3260), Localization.ResourceStrings.qjg(3546))))
         End Sub
 
-        Private Sub OnThirdSummaryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox5.Click
+        Private Sub OnParentSelectableClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox5.Click
             CyteRo.BSini.WriteINI(Localization.ResourceStrings.qjg(3222), Localization.ResourceStrings.qjg(14798), CStr(IIf(BsCheckBox5.Checked, Localization.ResourceStrings.qjg(3260), Localization.ResourceStrings.qjg(3546))))
         End Sub
 
@@ -186,9 +186,9 @@ Namespace PaymentRecords
 
         Private Sub OnWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
             ' The progress form may have been closed and disposed while the query ran.
-            If _currentSelection IsNot Nothing Then
-                If Not _currentSelection.IsDisposed Then
-                    _currentSelection.ForceClose()
+            If _progressForm IsNot Nothing Then
+                If Not _progressForm.IsDisposed Then
+                    _progressForm.ForceClose()
                 End If
             End If
             If e.Error IsNot Nothing Then
@@ -204,18 +204,18 @@ Namespace PaymentRecords
             BsDataGridView1.DataSource = _dataSource
         End Sub
 
-        Private Sub StartWorker(ByVal sender As Object, ByVal e As EventArgs) Handles BsButton3.Click
+        Private Sub OnQueryClick(ByVal sender As Object, ByVal e As EventArgs) Handles BsButton3.Click
             ' A click while the worker is busy is ignored. The progress form is reused unless it
             ' was never made or has already been disposed by closing.
             If Not BackgroundWorker1.IsBusy Then
-                If _currentSelection Is Nothing Then
-                    _currentSelection = New ProgressDialogs.ProgressForm
-                    _currentSelection.Show(Me)
-                ElseIf _currentSelection.IsDisposed Then
-                    _currentSelection = New ProgressDialogs.ProgressForm
-                    _currentSelection.Show(Me)
+                If _progressForm Is Nothing Then
+                    _progressForm = New ProgressDialogs.ProgressForm
+                    _progressForm.Show(Me)
+                ElseIf _progressForm.IsDisposed Then
+                    _progressForm = New ProgressDialogs.ProgressForm
+                    _progressForm.Show(Me)
                 Else
-                    _currentSelection.Show(Me)
+                    _progressForm.Show(Me)
                 End If
 
                 BackgroundWorker1.RunWorkerAsync()

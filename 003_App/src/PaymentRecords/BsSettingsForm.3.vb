@@ -78,7 +78,7 @@ Namespace PaymentRecords
 
         End Function
 
-        Private Sub OnSaveRecord(ByVal d As Object, ByVal e As EventArgs) Handles 详细信息ToolStripMenuItem.Click
+        Private Sub OnDetailsClick(ByVal d As Object, ByVal e As EventArgs) Handles 详细信息ToolStripMenuItem.Click
 
             Try
 
@@ -107,7 +107,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnDeleteRecord(ByVal d As Object, ByVal e As EventArgs) Handles 删除记录ToolStripMenuItem.Click
+        Private Sub OnDeleteRecordClick(ByVal d As Object, ByVal e As EventArgs) Handles 删除记录ToolStripMenuItem.Click
 
             Try
 
@@ -147,7 +147,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnEditRecord(ByVal d As Object, ByVal e As EventArgs) Handles 修改信息ToolStripMenuItem.Click
+        Private Sub OnEditClick(ByVal d As Object, ByVal e As EventArgs) Handles 修改信息ToolStripMenuItem.Click
 
             Try
 
@@ -180,7 +180,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnExportRecord(ByVal d As Object, ByVal e As EventArgs) Handles 收款ToolStripMenuItem.Click
+        Private Sub OnReceiptClick(ByVal d As Object, ByVal e As EventArgs) Handles 收款ToolStripMenuItem.Click
 
             Try
 
@@ -214,7 +214,7 @@ Namespace PaymentRecords
 
         End Sub
 
-        Private Sub OnViewDetails(ByVal d As Object, ByVal e As EventArgs) Handles 收款记录ToolStripMenuItem.Click
+        Private Sub OnReceiptRecordsClick(ByVal d As Object, ByVal e As EventArgs) Handles 收款记录ToolStripMenuItem.Click
 
             Try
 

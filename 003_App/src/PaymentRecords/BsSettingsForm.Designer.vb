@@ -217,7 +217,7 @@ Partial Class BsSettingsForm
     Friend WithEvents 删除记录ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BsCheckBox5 As CyteRo.BRARORIA.CustomCheckBox.BSCheckBox
 
-    Private _currentSelection As Object
+    Private _progressForm As Object
     Private _dataRecord As Object = New Projects.ProjectRecord()
     Private _totalAmount As Decimal
     Private _gridTable As Object = New System.Data.DataTable()

@@ -4,7 +4,7 @@ Namespace PaymentRecords
 Partial Friend Class BsSettingsForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub RefreshSummary(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim currentDay As DateTime = Today
         Dim startTime As DateTime = New DateTime(currentDay.Year, currentDay.Month, currentDay.Day, 0, 0, 0)
         Dim endTime As DateTime = New DateTime(currentDay.Year, currentDay.Month, currentDay.Day, 23, 59, 59)
@@ -69,9 +69,9 @@ Partial Friend Class BsSettingsForm
         Next
         BsTextBox2.Text = _totalAmount.ToString()
         ' The form may have been closed before the load finished.
-        If _currentSelection IsNot Nothing Then
-            If Not _currentSelection.IsDisposed Then
-                _currentSelection.ForceClose()
+        If _progressForm IsNot Nothing Then
+            If Not _progressForm.IsDisposed Then
+                _progressForm.ForceClose()
             End If
         End If
     End Sub
@@ -127,11 +127,11 @@ Partial Friend Class BsSettingsForm
         End If
     End Sub
 
-    Private Sub OnTreeSelect(sender As Object, e As EventArgs) Handles BsButton2.Click
+    Private Sub OnFindClick(sender As Object, e As EventArgs) Handles BsButton2.Click
         SelectNode(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 
-    Private Sub OnTreeKeyPress(sender As Object, e As KeyPressEventArgs) Handles BsTextBox3.BSDownEnter
+    Private Sub OnFindEnter(sender As Object, e As KeyPressEventArgs) Handles BsTextBox3.BSDownEnter
         SelectNode(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 End Class

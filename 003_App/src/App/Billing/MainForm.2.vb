@@ -20,7 +20,7 @@ Partial Friend Class MainForm
     Friend WithEvents DateTimePicker3 As System.Windows.Forms.DateTimePicker
     Friend WithEvents BsCheckBox5 As CyteRo.BRARORIA.CustomCheckBox.BSCheckBox
 
-    Private Sub ApplyDateFilter(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub OnFormLoad(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Dim today As DateTime = DateTime.Now
         Dim dayStart As DateTime = New DateTime(today.Year, today.Month, today.Day, 0, 0, 0)
         ' An end of 23:59:59 takes in the whole day to the second.
@@ -92,10 +92,10 @@ Partial Friend Class MainForm
         ' RunWorkerCompleted runs on the UI thread after DoWork has returned, so the amount set
         ' there is visible here.
         BsTextBox2.Text = _resultAmount.ToString()
-        If _currentSelection IsNot Nothing Then
+        If _progressForm IsNot Nothing Then
             ' A disposed selection is skipped because closing it would fail.
-            If Not _currentSelection.IsDisposed Then
-                _currentSelection.ForceClose()
+            If Not _progressForm.IsDisposed Then
+                _progressForm.ForceClose()
             End If
         End If
     End Sub
@@ -151,11 +151,11 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnSelectionChanged(sender As Object, e As System.EventArgs) Handles BsButton2.Click
+    Private Sub OnFindClick(sender As Object, e As System.EventArgs) Handles BsButton2.Click
         PopulateNodes(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 
-    Private Sub OnKeyPressed(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox3.BSDownEnter
+    Private Sub OnFindEnter(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox3.BSDownEnter
         PopulateNodes(TreeView1, Trim(BsTextBox3.Text))
     End Sub
 End Class

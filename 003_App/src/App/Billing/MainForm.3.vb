@@ -72,11 +72,11 @@ Namespace App.Billing
             Return d
         End Function
 
-        Private Sub OnValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton1.Click
+        Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton1.Click
             SaveRecord()
         End Sub
 
-        Private Sub OnKeyPressed2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox4.BSDownEnter
+        Private Sub OnSaveEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles BsTextBox4.BSDownEnter
             SaveRecord()
         End Sub
 
@@ -137,17 +137,17 @@ Namespace App.Billing
             End If
         End Sub
 
-        Private Sub PrintDateSummary(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox1.Click
+        Private Sub OnKeepItemClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox1.Click
             ' The three handlers each store one checkbox under its own key in the same ini
             ' section. Each writes one of two fixed strings for checked and unchecked.
             CyteRo.BSini.WriteINI(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(3238), CStr(IIf(BsCheckBox1.Checked, Localization.ResourceStrings.GetString(3260), Localization.ResourceStrings.GetString(3546))))
         End Sub
 
-        Private Sub PrintRangeSummary(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox2.Click
+        Private Sub OnConfirmBeforeSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox2.Click
             CyteRo.BSini.WriteINI(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(3266), CStr(IIf(BsCheckBox2.Checked, Localization.ResourceStrings.GetString(3260), Localization.ResourceStrings.GetString(3546))))
         End Sub
 
-        Private Sub PrintTotalSummary(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox5.Click
+        Private Sub OnParentSelectableClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsCheckBox5.Click
             CyteRo.BSini.WriteINI(Localization.ResourceStrings.GetString(3222), Localization.ResourceStrings.GetString(3288), CStr(IIf(BsCheckBox5.Checked, Localization.ResourceStrings.GetString(3260), Localization.ResourceStrings.GetString(3546))))
         End Sub
 
@@ -182,9 +182,9 @@ Namespace App.Billing
         Sub OnWorkCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles _recordWorker.RunWorkerCompleted
             ' The user may have closed the progress form before the work ends, so it is only
             ' closed while it is not disposed.
-            If _currentSelection IsNot Nothing Then
-                If Not _currentSelection.IsDisposed Then
-                    _currentSelection.ForceClose()
+            If _progressForm IsNot Nothing Then
+                If Not _progressForm.IsDisposed Then
+                    _progressForm.ForceClose()
                 End If
             End If
             If e.Error IsNot Nothing Then
@@ -198,24 +198,24 @@ Namespace App.Billing
             BsDataGridView1.BSAddSetData(_detailTable)
         End Sub
 
-        Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton3.Click
+        Private Sub OnQueryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BsButton3.Click
             ' RunWorkerAsync throws InvalidOperationException while the worker is busy. The
             ' progress form is reused unless it was never made or has been disposed.
             If Not _recordWorker.IsBusy Then
-                If _currentSelection Is Nothing Then
-                    _currentSelection = New ProgressDialogs.ProgressForm
-                    _currentSelection.Show(Me)
-                ElseIf _currentSelection.IsDisposed Then
-                    _currentSelection = New ProgressDialogs.ProgressForm
-                    _currentSelection.Show(Me)
+                If _progressForm Is Nothing Then
+                    _progressForm = New ProgressDialogs.ProgressForm
+                    _progressForm.Show(Me)
+                ElseIf _progressForm.IsDisposed Then
+                    _progressForm = New ProgressDialogs.ProgressForm
+                    _progressForm.Show(Me)
                 Else
-                    _currentSelection.Show(Me)
+                    _progressForm.Show(Me)
                 End If
                 _recordWorker.RunWorkerAsync()
             End If
         End Sub
 
-        Private Function CheckFieldValues(ByVal rowIndex As Integer, ByVal report As Expenses.ExpenseReport) As Boolean
+        Private Function UpdateRow(ByVal rowIndex As Integer, ByVal report As Expenses.ExpenseReport) As Boolean
             Try
                 ' The header text is also used as the cell key, so it must match the column name.
                 ' A field matches by either of its two keys, but the value is always read from the

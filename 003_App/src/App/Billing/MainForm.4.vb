@@ -49,7 +49,7 @@ Namespace App.Billing
             Return report
         End Function
 
-        Private Sub OnLoadRecords(sender As Object, e As EventArgs) Handles _detailsMenuItem.Click
+        Private Sub OnDetailsClick(sender As Object, e As EventArgs) Handles _detailsMenuItem.Click
             ' If no cell is current, CurrentCell is Nothing and the handler leaves through the
             ' catch without showing a message.
             Try
@@ -67,7 +67,7 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnPayClick(sender As Object, e As EventArgs) Handles _deleteRecordMenuItem.Click
+        Private Sub OnDeleteRecordClick(sender As Object, e As EventArgs) Handles _deleteRecordMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
@@ -100,7 +100,7 @@ Namespace App.Billing
                     Dim entryForm As ExpenseEntry.ExpenseEntryForm = New ExpenseEntry.ExpenseEntryForm(report, False)
                     If entryForm.ShowDialog() = DialogResult.OK Then
                         ' The report passed here is the same object that was given to the dialog.
-                        CheckFieldValues(BsDataGridView1.CurrentCell.RowIndex, report)
+                        UpdateRow(BsDataGridView1.CurrentCell.RowIndex, report)
                         Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3756))
                         okBox.ShowDialog()
                     End If
@@ -109,7 +109,7 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnDeleteClick(sender As Object, e As EventArgs) Handles _receiptMenuItem.Click
+        Private Sub OnReceiptClick(sender As Object, e As EventArgs) Handles _receiptMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
@@ -117,7 +117,7 @@ Namespace App.Billing
                 If report.Id > 0L Then
                     Dim editDialog As h.RecordEditDialog = New h.RecordEditDialog(report, False)
                     If editDialog.ShowDialog() = DialogResult.OK Then
-                        CheckFieldValues(BsDataGridView1.CurrentCell.RowIndex, report)
+                        UpdateRow(BsDataGridView1.CurrentCell.RowIndex, report)
                         bf.AppContext.mtl.msw(ResourceStrings.qjg(3454), True)
                         Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3770))
                         okBox.ShowDialog()
@@ -127,7 +127,7 @@ Namespace App.Billing
             End Try
         End Sub
 
-        Private Sub OnDetailsClick(sender As Object, e As EventArgs) Handles _receiptRecordMenuItem.Click
+        Private Sub OnReceiptRecordsClick(sender As Object, e As EventArgs) Handles _receiptRecordMenuItem.Click
             Try
                 Dim report As ExpenseReport = New ExpenseReport()
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)

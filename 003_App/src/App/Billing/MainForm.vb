@@ -16,7 +16,7 @@ Partial Friend Class MainForm
     Friend WithEvents _modifyInfoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _deleteRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
 
-    Private _currentSelection As Object
+    Private _progressForm As Object
     Private _dataStore As Object
     Private _resultAmount As Decimal
     Private _sourceTable As Object
