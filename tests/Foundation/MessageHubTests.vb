@@ -4,9 +4,9 @@ Namespace Foundation
         <Fact>
         Public Sub PublishedMessageReachesSubscriber()
             Dim received As New List(Of String)
-            Dim callback As New be.LogWriter.ReportCallback(Sub(message, flag) received.Add(message & "|" & flag))
-            bf.AppContext.mtl.msu(callback)
-            bf.AppContext.mtl.msw("saved", True)
+            Dim callback As New Messaging.LogWriter.ReportCallback(Sub(message, flag) received.Add(message & "|" & flag))
+            Messaging.AppContext.MessageHub.Subscribe(callback)
+            Messaging.AppContext.MessageHub.Publish("saved", True)
             Assert.Equal({"saved|True"}, received.ToArray())
         End Sub
     End Class

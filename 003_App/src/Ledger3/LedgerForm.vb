@@ -294,7 +294,7 @@ Partial Class LedgerForm
                     BsTextBox1.Text = ""
                     TreeView1.SelectedNode = Nothing
                 End If
-                bf.AppContext.mtl.msw(ResourceStrings.qjg(3454), True)
+                Messaging.AppContext.MessageHub.Publish(ResourceStrings.qjg(3454), True)
                 Dim msg3 As New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3470))
                 msg3.ShowDialog()
             Else

@@ -120,7 +120,7 @@ Namespace PaymentRecords
                         BsTextBox1.Text = ""
                         TreeView1.SelectedNode = Nothing
                     End If
-                    bf.AppContext.mtl.msw(Localization.ResourceStrings.qjg(3454), True)
+                    Messaging.AppContext.MessageHub.Publish(Localization.ResourceStrings.qjg(3454), True)
                     Dim saved As New CyteRo.MsgBoxOK(Localization.ResourceStrings.qjg(3462), Localization.ResourceStrings.qjg(3470))
                     saved.ShowDialog()
                 Else

@@ -201,7 +201,7 @@ Namespace PaymentRecords
                         CheckRecordFields(BsDataGridView1.CurrentCell.RowIndex, hs)
 
                         ' The status message is written before the confirmation box is shown.
-                        bf.AppContext.mtl.msw(Localization.ResourceStrings.GetString(3454), True)
+                        Messaging.AppContext.MessageHub.Publish(Localization.ResourceStrings.GetString(3454), True)
 
                         Dim amg As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(14842))
                         amg.ShowDialog()

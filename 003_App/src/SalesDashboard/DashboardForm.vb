@@ -31,7 +31,7 @@ Partial Friend Class DashboardForm
     Private Sub DashboardForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' OnReport is registered before the first load, so reports that arrive later can start
         ' reloads.
-        bf.AppContext.mtl.msu(New be.LogWriter.ReportCallback(AddressOf OnReport))
+        Messaging.AppContext.MessageHub.Subscribe(New Messaging.LogWriter.ReportCallback(AddressOf OnReport))
         ' RunWorkerAsync throws when the worker is already running, so every start is guarded by
         ' IsBusy. A request made during a run is dropped, not queued.
         If Not BackgroundWorker1.IsBusy Then

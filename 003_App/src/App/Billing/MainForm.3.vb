@@ -121,7 +121,7 @@ Namespace App.Billing
                         BsTextBox1.Text = ""
                         TreeView1.SelectedNode = Nothing
                     End If
-                    bf.AppContext.mtl.msw(Localization.ResourceStrings.GetString(3454), True)
+                    Messaging.AppContext.MessageHub.Publish(Localization.ResourceStrings.GetString(3454), True)
                     Dim done As New CyteRo.MsgBoxOK(Localization.ResourceStrings.GetString(3462), Localization.ResourceStrings.GetString(3470))
                     done.ShowDialog()
                 Else

@@ -118,7 +118,7 @@ Namespace App.Billing
                     Dim editDialog As h.RecordEditDialog = New h.RecordEditDialog(report, False)
                     If editDialog.ShowDialog() = DialogResult.OK Then
                         UpdateRow(BsDataGridView1.CurrentCell.RowIndex, report)
-                        bf.AppContext.mtl.msw(ResourceStrings.qjg(3454), True)
+                        Messaging.AppContext.MessageHub.Publish(ResourceStrings.qjg(3454), True)
                         Dim okBox As MsgBoxOK = New MsgBoxOK(ResourceStrings.qjg(3462), ResourceStrings.qjg(3770))
                         okBox.ShowDialog()
                     End If

@@ -4,8 +4,7 @@ Imports ProjectData
 Imports App.Accounting
 Imports Localization.ResourceStrings
 Imports ProgressDialogs
-Imports bf
-Imports be
+Imports Messaging
 Imports Configuration
 Imports Ledger
 Imports DataAccess2
@@ -387,7 +386,7 @@ Friend Class CategoryForm
                 TreeView1.SelectedNode = Nothing
             End If
 
-            AppContext.mtl.msw(qjg(3454), True)
+            AppContext.MessageHub.Publish(qjg(3454), True)
 
             Dim ok As New CyteRo.MsgBoxOK(qjg(3462), qjg(3470))
             ok.ShowDialog()
