@@ -182,8 +182,8 @@ Partial Class LedgerForm
 
     Private Sub findname(ByVal t As TreeView, ByVal s As String)
         For Each b As System.Windows.Forms.TreeNode In t.Nodes
-            If bb(b, s) IsNot Nothing Then
-                t.SelectedNode = bb(b, s)
+            If FindNode(b, s) IsNot Nothing Then
+                t.SelectedNode = FindNode(b, s)
                 t.SelectedNode.EnsureVisible()
                 t.Focus()
                 Exit Sub
@@ -197,14 +197,14 @@ Partial Class LedgerForm
     ''' Depth-first search, checking the node itself before its children. The match is a
     ''' case-sensitive substring test, so an empty search string matches the first root.
     ''' </summary>
-    Private Function bb(t As TreeNode, ByVal s As String) As TreeNode
+    Private Function FindNode(t As TreeNode, ByVal s As String) As TreeNode
         If t.Text.Contains(s) Then
             Return t
         End If
         For Each b As System.Windows.Forms.TreeNode In t.Nodes
-            Dim aa = bb(b, s)
-            If Not aa Is Nothing Then
-                Return aa
+            Dim found = FindNode(b, s)
+            If Not found Is Nothing Then
+                Return found
             End If
         Next
         Return Nothing

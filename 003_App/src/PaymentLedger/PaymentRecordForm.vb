@@ -21,7 +21,7 @@ Friend Class PaymentRecordForm
     End Sub
 
     '查询数据
-    Private Sub pldata_ToDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
         ' Runs on the worker thread. Invoke hands the query result to pllongdate on the UI thread
         ' as its first argument, because the grid may only be filled from there.
@@ -46,7 +46,7 @@ Friend Class PaymentRecordForm
     ''' Closes the progress form when a load ends. At the first load, started from Load, no form
     ''' exists yet, so fk is Nothing and nothing is closed.
     ''' </summary>
-    Private Sub llldsd_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+    Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
         Dim zxb As Boolean
 
@@ -71,7 +71,7 @@ Friend Class PaymentRecordForm
     ''' Same rule as the date-range load: close the progress form only if it exists and is not
     ''' disposed.
     ''' </summary>
-    Private Sub lalla_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
+    Private Sub BackgroundWorker2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
 
         Dim zxb As Boolean
 
@@ -90,7 +90,7 @@ Friend Class PaymentRecordForm
 
     End Sub
 
-    Private Sub kk(ByVal d As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
+    Private Sub BackgroundWorker2_DoWork(ByVal d As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
 
         ' The checkbox picks the query. When checked, the conditions are matched with
         ' QueryRecordsByCriteriaLike; otherwise they go to QueryRecordsByCriteria. Both are

@@ -27,7 +27,7 @@ Partial Class ProjectEditForm
         originalName = item.XiangMuMingCheng
     End Sub
 
-    Private Sub de_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ProjectEditForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If loadFromDatabase Then
             BackgroundWorker1.RunWorkerAsync()
         Else

@@ -14,7 +14,7 @@ Class ProjectEditForm
         FSDk = ds
         bianjimoshi = bj
     End Sub
-    Private Sub csh(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+    Private Sub ProjectEditForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
         ' In edit mode the fields are filled only after the background load finishes.
         If bianjimoshi Then

@@ -27,7 +27,7 @@ Class ProjectEditForm
     ''' <param name="e"></param>
     ''' <remarks></remarks>
 
-    Private Sub WlDanWeianjian_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub ProjectEditForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         If isAdd Then
             BackgroundWorker1.RunWorkerAsync()
         Else
