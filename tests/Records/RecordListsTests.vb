@@ -169,7 +169,7 @@ Public Class RecordListsTests
             (Function() New ExpenseEntry.ExpenseEntryForm(report), "Expenses.ExpenseReport"),
             (Function() New ExpenseEntryForms.ExpenseEntryForm(report), "Expenses.ExpenseReport"),
             (Function() New Vouchers.VoucherEditForm(report), "Expenses.ExpenseReport"),
-            (Function() New h.RecordEditDialog(report), "Expenses.ExpenseReport"),
+            (Function() New ReceiptEntry.RecordEditDialog(report), "Expenses.ExpenseReport"),
             (Function() New DataGridForms.DataGridViewerForm(report), "Expenses.ExpenseReport"),
             (Function() New Ledger2.RecordEditForm(receipt), "App.Receipts.Receipt"),
             (Function() New LedgerForms.LedgerEntryForm(entry), "App.Accounting.LedgerRecord"),

@@ -115,7 +115,7 @@ Namespace App.Billing
                 report = BuildRecord(BsDataGridView1.CurrentCell.RowIndex)
                 report = ExpenseTracker.ExpenseDataAccess.FindRecordByIdReflective(report.Id)
                 If report.Id > 0L Then
-                    Dim editDialog As h.RecordEditDialog = New h.RecordEditDialog(report, False)
+                    Dim editDialog As ReceiptEntry.RecordEditDialog = New ReceiptEntry.RecordEditDialog(report, False)
                     If editDialog.ShowDialog() = DialogResult.OK Then
                         UpdateRow(BsDataGridView1.CurrentCell.RowIndex, report)
                         Messaging.AppContext.MessageHub.Publish(ResourceStrings.qjg(3454), True)

@@ -1,4 +1,4 @@
-Namespace h
+Namespace ReceiptEntry
 Friend Class RecordEditDialog
     Public Sub New(ByRef d As Expenses.ExpenseReport, Optional e As Boolean = False)
 

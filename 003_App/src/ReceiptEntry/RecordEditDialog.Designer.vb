@@ -1,4 +1,4 @@
-Namespace h
+Namespace ReceiptEntry
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class RecordEditDialog
     Inherits System.Windows.Forms.Form
