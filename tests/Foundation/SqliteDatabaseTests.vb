@@ -37,6 +37,21 @@ Namespace Foundation
             Assert.Equal(ConnectionState.Closed, db.GetConnection.State)
         End Sub
 
+        ''' <summary>Statements run in one transaction keep its connection open, so all are committed.</summary>
+        <Fact>
+        Public Sub TransactionSpansSeveralStatements()
+            Dim db = NewDatabase()
+            db.ExecuteNonQuery2("CREATE TABLE t (n INTEGER)", Nothing)
+            db.OpenConnection()
+            Dim tran = db.GetConnection.BeginTransaction()
+            db.ExecuteNonQueryInTransaction("INSERT INTO t VALUES (1)", Nothing, tran)
+            db.ExecuteScalarInTransaction("INSERT INTO t VALUES (2)", Nothing, tran)
+            Assert.Equal(2, db.ExecuteDataSetInTransaction("SELECT n FROM t", Nothing, tran).Tables(0).Rows.Count)
+            tran.Commit()
+            db.CloseIfOpen()
+            Assert.Equal(2L, CLng(db.ExecuteScalar2("SELECT COUNT(*) FROM t", Nothing)))
+        End Sub
+
         ''' <summary>A size is set only when positive; an input parameter carries its value.</summary>
         <Fact>
         Public Sub CreateInputParameterAppliesSizeAndValue()
