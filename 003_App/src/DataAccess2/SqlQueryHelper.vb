@@ -17,7 +17,8 @@ Class SqlQueryHelper
         args(1).Value = endDate
         Dim dal As New SqliteDatabase
         Dim ret As Decimal = 0
-        ret = Convert.ToDecimal(dal.ExecuteScalar2(sql, args))
+        Dim total As Object = dal.ExecuteScalar2(sql, args)
+        If Not IsDBNull(total) Then ret = Convert.ToDecimal(total)
         Return ret
     End Function
     ''' <summary>
@@ -31,7 +32,8 @@ Class SqlQueryHelper
         args(1).Value = endDate
         Dim dal As New SqliteDatabase
         Dim ret As Long = 0
-        ret = Convert.ToInt64(dal.ExecuteScalar2(sql, args))
+        Dim total As Object = dal.ExecuteScalar2(sql, args)
+        If Not IsDBNull(total) Then ret = Convert.ToInt64(total)
         Return ret
     End Function
 
@@ -326,6 +328,7 @@ Class SqlQueryHelper
         Dim h As New SqliteDatabase
         Dim reader As SQLiteDataReader
         reader = h.ExecuteReader2(sql, args)
+        Try
         If reader.Read Then
             bo.ID = reader.GetValue(0)
             bo.XiangMuMingCheng = reader.GetValue(1)
@@ -338,6 +341,9 @@ Class SqlQueryHelper
             reader.Close()
             Return bo
         End If
+        Finally
+            reader.Close()
+        End Try
     End Function
 #End Region
 
@@ -555,6 +561,7 @@ Class SqlQueryHelper
         Dim h As New SqliteDatabase
         Dim reader As SQLiteDataReader
         reader = h.ExecuteReader2(sql, args)
+        Try
         If reader.Read Then
             Dim i As Integer = 0
             For Each x As Hashtable In bo.Rows.ToArray
@@ -567,6 +574,9 @@ Class SqlQueryHelper
             reader.Close()
             Return bo
         End If
+        Finally
+            reader.Close()
+        End Try
     End Function
 #End Region
 
