@@ -39,11 +39,11 @@ Partial Class LedgerForm
     ''' </summary>
     Private Sub getbody(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-        Dim nnnn As DataTable = ProjectRepository.GetProjectTable("")
+        Dim table As DataTable = ProjectRepository.GetProjectTable("")
         ' Invoke blocks until setbody has run, so dtObj is set before the completed handler reads
         ' it. With EventHandler and one argument, the table arrives as the sender and e is
         ' EventArgs.Empty.
-        Me.Invoke(New EventHandler(AddressOf setbody), nnnn)
+        Me.Invoke(New EventHandler(AddressOf setbody), table)
         currentRecord = LedgerQueries.BuildRecordFromReader()
 
     End Sub
@@ -71,32 +71,32 @@ Partial Class LedgerForm
         If dtObj.Rows.Count > 0 Then
             Dim list As New List(Of ProjectRecord)
             For i As Integer = 0 To dtObj.Rows.Count - 1
-                Dim bbvb As New ProjectRecord
+                Dim record As New ProjectRecord
                 ' If any conversion throws, the rest of that row is skipped, and the partly filled
                 ' record is not added to the list.
                 Try
-                    Dim gg2222 As Integer = dtObj.Columns.Count - 1
-                    For kk As Integer = 0 To gg2222
-                        Dim k2k As String = dtObj.Columns(kk).ColumnName
-                        Dim gg As Hashtable() = bbvb.Rows.ToArray
-                        For i3 As Integer = 0 To gg.Length - 1
+                    Dim lastColumn As Integer = dtObj.Columns.Count - 1
+                    For columnIndex As Integer = 0 To lastColumn
+                        Dim columnName As String = dtObj.Columns(columnIndex).ColumnName
+                        Dim fieldMaps As Hashtable() = record.Rows.ToArray
+                        For fieldIndex As Integer = 0 To fieldMaps.Length - 1
                             ' A column matches by either mapping name, but the property is always
                             ' looked up by the second name.
-                            If gg(i3).Item(ResourceStrings.qjg(3310)).ToString() = k2k Or gg(i3).Item(ResourceStrings.qjg(3318)).ToString() = k2k Then
+                            If fieldMaps(fieldIndex).Item(ResourceStrings.qjg(3310)).ToString() = columnName Or fieldMaps(fieldIndex).Item(ResourceStrings.qjg(3318)).ToString() = columnName Then
                                 Dim bCanSetType As Type
                                 bCanSetType = GetType(ProjectRecord)
-                                Dim bCanSetPropInfo As PropertyInfo = bCanSetType.GetProperty(gg(i3).Item(ResourceStrings.qjg(3318)).ToString())
-                                Dim fieldType As String = gg(i3).Item(ResourceStrings.qjg(3326)).ToString()
+                                Dim bCanSetPropInfo As PropertyInfo = bCanSetType.GetProperty(fieldMaps(fieldIndex).Item(ResourceStrings.qjg(3318)).ToString())
+                                Dim fieldType As String = fieldMaps(fieldIndex).Item(ResourceStrings.qjg(3326)).ToString()
                                 If fieldType = ResourceStrings.qjg(3334) Then
-                                    bCanSetPropInfo.SetValue(bbvb, CInt(dtObj.Rows(i).Item(k2k).ToString()), Nothing)
+                                    bCanSetPropInfo.SetValue(record, CInt(dtObj.Rows(i).Item(columnName).ToString()), Nothing)
                                 ElseIf fieldType = ResourceStrings.qjg(3342) Then
-                                    bCanSetPropInfo.SetValue(bbvb, CDec(dtObj.Rows(i).Item(k2k).ToString()), Nothing)
+                                    bCanSetPropInfo.SetValue(record, CDec(dtObj.Rows(i).Item(columnName).ToString()), Nothing)
                                 ElseIf fieldType = ResourceStrings.qjg(3350) Then
                                     ' Dates are parsed, formatted with a fixed pattern and parsed
                                     ' again, so only what that pattern keeps survives.
-                                    bCanSetPropInfo.SetValue(bbvb, Convert.ToDateTime(Format(Convert.ToDateTime(dtObj.Rows(i).Item(k2k).ToString()), ResourceStrings.qjg(1838))), Nothing)
+                                    bCanSetPropInfo.SetValue(record, Convert.ToDateTime(Format(Convert.ToDateTime(dtObj.Rows(i).Item(columnName).ToString()), ResourceStrings.qjg(1838))), Nothing)
                                 Else
-                                    bCanSetPropInfo.SetValue(bbvb, dtObj.Rows(i).Item(k2k).ToString(), Nothing)
+                                    bCanSetPropInfo.SetValue(record, dtObj.Rows(i).Item(columnName).ToString(), Nothing)
                                 End If
                             End If
                         Next
@@ -104,7 +104,7 @@ Partial Class LedgerForm
                 Catch ex As Exception
                     Continue For
                 End Try
-                list.Add(bbvb)
+                list.Add(record)
             Next
             buildtree(list)
         End If
@@ -126,12 +126,12 @@ Partial Class LedgerForm
 
         ' Parent id 0 means top level. A child whose parent has not been seen yet goes to the root
         ' for now and is moved by the second pass.
-        For Each bbvb As ProjectRecord In huoqu
-            Dim node As New TreeNode(bbvb.XiangMuMingCheng)
-            node.Tag = bbvb.ProjectId
-            If bbvb.ShangJiBianHao <> 0 Then
+        For Each record As ProjectRecord In huoqu
+            Dim node As New TreeNode(record.XiangMuMingCheng)
+            node.Tag = record.ProjectId
+            If record.ShangJiBianHao <> 0 Then
                 Dim parentNode As TreeNode = Nothing
-                If dict.TryGetValue(CInt(bbvb.ShangJiBianHao), parentNode) Then
+                If dict.TryGetValue(CInt(record.ShangJiBianHao), parentNode) Then
                     parentNode.Nodes.Add(node)
                 Else
                     Me.TreeView1.Nodes.Add(node)
@@ -140,7 +140,7 @@ Partial Class LedgerForm
                 Me.TreeView1.Nodes.Add(node)
             End If
             ' ProjectId must be unique. A repeated id makes Dictionary.Add throw.
-            dict.Add(CInt(bbvb.ProjectId), node)
+            dict.Add(CInt(record.ProjectId), node)
         Next
 
         ' Iterate over a copy, because root nodes are removed from TreeView1.Nodes inside the
@@ -148,13 +148,13 @@ Partial Class LedgerForm
         For Each na As TreeNode In Me.TreeView1.Nodes.Cast(Of TreeNode)().ToList
 
             Dim id As Integer = CInt(na.Tag)
-            Dim jjj As ProjectRecord = huoqu.FirstOrDefault(Function(x) x.ProjectId = id)
+            Dim match As ProjectRecord = huoqu.FirstOrDefault(Function(x) x.ProjectId = id)
 
-            If jjj IsNot Nothing AndAlso jjj.ShangJiBianHao <> 0 Then
-                Dim nn3 As TreeNode = Nothing
-                If dict.TryGetValue(CInt(jjj.ShangJiBianHao), nn3) AndAlso Not nn3 Is Nothing Then
+            If match IsNot Nothing AndAlso match.ShangJiBianHao <> 0 Then
+                Dim parentNode As TreeNode = Nothing
+                If dict.TryGetValue(CInt(match.ShangJiBianHao), parentNode) AndAlso Not parentNode Is Nothing Then
                     Me.TreeView1.Nodes.Remove(na)
-                    nn3.Nodes.Add(na)
+                    parentNode.Nodes.Add(na)
                 End If
             End If
         Next
