@@ -208,14 +208,13 @@ Namespace ItemManagement
         End Sub
 
         Private Sub MoveUpClick(sender As Object, e As EventArgs) Handles ToolStripButton4.Click, 上移ToolStripMenuItem.Click
-            Dim began As Boolean = False
             Try
                 Dim tmp As Node = TreeListView1.FocusedNode
                 If tmp IsNot Nothing AndAlso tmp.Owner IsNot Nothing Then
                     Dim prev As Node = tmp.PrevSibling
                     If prev IsNot Nothing Then
                         TreeListView1.BeginUpdate()
-                        began = True
+                        Try
                         Dim current As New ProjectRecord
                         Dim other As New ProjectRecord
                         ' Both records are read before either update, so each one receives the
@@ -234,29 +233,25 @@ Namespace ItemManagement
                         ' reinserted after the focused node.
                         prev.Owner.Remove(prev)
                         tmp.Owner.InsertAfter(prev, tmp)
-                        TreeListView1.EndUpdate()
-                        began = False
+                        Finally
+                            TreeListView1.EndUpdate()
+                        End Try
                     End If
                 End If
             Catch ex As Exception
                 Dim err As New MsgBoxErr(ResourceStrings.qjg(1880), ex.Message)
                 err.ShowDialog()
-            Finally
-                If began Then
-                    TreeListView1.EndUpdate()
-                End If
             End Try
         End Sub
 
         Private Sub MoveDownClick(sender As Object, e As EventArgs) Handles ToolStripButton5.Click, 下移ToolStripMenuItem.Click
-            Dim began As Boolean = False
             Try
                 Dim tmp As Node = TreeListView1.FocusedNode
                 If tmp IsNot Nothing AndAlso tmp.Owner IsNot Nothing Then
                     Dim nextNode As Node = tmp.NextSibling
                     If nextNode IsNot Nothing Then
                         TreeListView1.BeginUpdate()
-                        began = True
+                        Try
                         Dim current As New ProjectRecord
                         Dim other As New ProjectRecord
                         current = SqliteDataAccess.CreateProjectFromMap(CInt(tmp.Tag.ToString()))
@@ -272,17 +267,14 @@ Namespace ItemManagement
                         ' SortOrder exchange above.
                         tmp.Owner.Remove(tmp)
                         nextNode.Owner.InsertAfter(tmp, nextNode)
-                        TreeListView1.EndUpdate()
-                        began = False
+                        Finally
+                            TreeListView1.EndUpdate()
+                        End Try
                     End If
                 End If
             Catch ex As Exception
                 Dim err As New MsgBoxErr(ResourceStrings.qjg(1880), ex.Message)
                 err.ShowDialog()
-            Finally
-                If began Then
-                    TreeListView1.EndUpdate()
-                End If
             End Try
         End Sub
 
