@@ -650,27 +650,26 @@ Namespace ExpenseTracker
             Dim reader As SQLiteDataReader
             reader = db.ExecuteReader2(sql, parameters)
             Try
-                Dim found As Boolean
-                found = reader.Read
-                If found Then
-                    ' Column positions 0–7 are fixed. The statement from resource 12522 must select
-                    ' the columns in exactly this order.
-                    record.Id = CLng(reader.GetValue(0))
-                    record.TianJiaRiQi = CDate(reader.GetValue(1))
-                    record.FaShengRiQi = CDate(reader.GetValue(2))
-                    record.XiangMuMingCheng = CStr(reader.GetValue(3))
-                    record.LeiXing = CStr(reader.GetValue(4))
-                    record.Amount = CDec(reader.GetValue(5))
-                    record.Remark = CStr(reader.GetValue(6))
-                    record.RemarkRtf = CStr(reader.GetValue(7))
-                    reader.Close()
-                    Return record
-                Else
-                    reader.Close()
-                End If
-            Catch ex As Exception
+            Dim found As Boolean
+            found = reader.Read
+            If found Then
+                ' Column positions 0–7 are fixed. The statement from resource 12522 must select
+                ' the columns in exactly this order.
+                record.Id = CLng(reader.GetValue(0))
+                record.TianJiaRiQi = CDate(reader.GetValue(1))
+                record.FaShengRiQi = CDate(reader.GetValue(2))
+                record.XiangMuMingCheng = CStr(reader.GetValue(3))
+                record.LeiXing = CStr(reader.GetValue(4))
+                record.Amount = CDec(reader.GetValue(5))
+                record.Remark = CStr(reader.GetValue(6))
+                record.RemarkRtf = CStr(reader.GetValue(7))
                 reader.Close()
-                Throw
+                Return record
+            Else
+                reader.Close()
+            End If
+            Finally
+                reader.Close()
             End Try
             Return record
         End Function
@@ -874,25 +873,24 @@ Namespace ExpenseTracker
             Dim reader As SQLiteDataReader
             reader = db.ExecuteReader2(sql, parameters)
             Try
-                If reader.Read Then
-                    Dim index As Integer
-                    index = 0
-                    ' Reader column i is assigned to the i-th entry of Records. BuildKeyedText must
-                    ' therefore emit the columns in the same order as Records.
-                    For Each column As Hashtable In record.Records.ToArray
-                        ' SetValue receives the raw reader value. A DBNull, or a type the property
-                        ' can't accept, makes SetValue throw.
-                        recordType.GetProperty(column(ResourceStrings.GetString(3318)).ToString).SetValue(record, reader.GetValue(index), Nothing)
-                        index += 1
-                    Next
-                    reader.Close()
-                    Return record
-                Else
-                    reader.Close()
-                End If
-            Catch ex As Exception
+            If reader.Read Then
+                Dim index As Integer
+                index = 0
+                ' Reader column i is assigned to the i-th entry of Records. BuildKeyedText must
+                ' therefore emit the columns in the same order as Records.
+                For Each column As Hashtable In record.Records.ToArray
+                    ' SetValue receives the raw reader value. A DBNull, or a type the property
+                    ' can't accept, makes SetValue throw.
+                    recordType.GetProperty(column(ResourceStrings.GetString(3318)).ToString).SetValue(record, reader.GetValue(index), Nothing)
+                    index += 1
+                Next
                 reader.Close()
-                Throw
+                Return record
+            Else
+                reader.Close()
+            End If
+            Finally
+                reader.Close()
             End Try
             Return record
         End Function
