@@ -33,4 +33,23 @@ Public Class PaintTests
             Assert.True(colours.Count > 1, controlType.Name & " drew a single colour")
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The pointer enters the panel, moves onto a child and leaves the panel across it: the hover
+    ''' look must end, as it does when the pointer leaves over the panel itself.
+    ''' </summary>
+    <Fact>
+    Public Sub BSPanel_LeavingAcrossAChildEndsTheHover()
+        Using f As New Form With {.StartPosition = FormStartPosition.Manual, .Location = Control.MousePosition + New Size(50, 50)}
+            Dim panel As New CustomPanel.BSPanel, child As New Label
+            panel.Controls.Add(child)
+            f.Controls.Add(panel)
+            f.Show()
+            Dim raise = Sub(c As Control, name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+            raise(panel, "OnMouseEnter")
+            raise(child, "OnMouseLeave")
+            Dim state = GetType(CustomPanel.BSPanel).GetField("mControlState", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Assert.Equal("Default", state.GetValue(panel).ToString())
+        End Using
+    End Sub
 End Class

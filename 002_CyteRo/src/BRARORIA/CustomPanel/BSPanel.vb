@@ -61,12 +61,11 @@ Namespace BRARORIA.CustomPanel
     ''' <summary>
     ''' Runs for MouseLeave from any child. It only forwards when the cursor has really left the
     ''' panel's screen rectangle, so moving from a child back over the panel does not count as
-    ''' leaving. It calls the base method directly, so this class's OnMouseLeave override is not run
-    ''' and the state is not changed here.
+    ''' leaving. It runs this class's OnMouseLeave, so the hover state goes back to Default.
     ''' </summary>
     Public Sub SubControlLeave(ByVal sender As Object, ByVal e As EventArgs)
         If Not Me.RectangleToScreen(Me.ClientRectangle).Contains(MousePosition) Then
-            MyBase.OnMouseLeave(e)
+            OnMouseLeave(e)
         End If
     End Sub
     ''' <summary>
