@@ -326,14 +326,14 @@ Public Class OfficeExcelHelper
     End Function
 
     ''' <summary>
-    ''' This must run before save or Quit, because those set thisWorkbook and thisExcel to Nothing,
-    ''' and there would be nothing left to release. GC.Collect lets the released wrappers be
-    ''' finalized so the Excel process can end.
+    ''' Runs after save or Quit, which set thisWorkbook and thisExcel to Nothing; only what is still
+    ''' held is released. GC.Collect lets the released wrappers be finalized so the Excel process
+    ''' can end.
     ''' </summary>
     Public Sub [Exit]()
         Try
-            Runtime.InteropServices.Marshal.ReleaseComObject(thisWorkbook)
-            Runtime.InteropServices.Marshal.ReleaseComObject(thisExcel)
+            If thisWorkbook IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(thisWorkbook)
+            If thisExcel IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(thisExcel)
             GC.Collect()
         Catch
             Throw New Exception("Excel进程结束错误！")

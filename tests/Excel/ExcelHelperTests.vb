@@ -167,6 +167,7 @@ Public Class ExcelHelperTests
         helper.SetRangeBordersLineStylede(helper.GetRange(4, "A", "B"))
         helper.SetChartData(1, 1, {1, 2})
         helper.save(output)
+        helper.[Exit]()
 
         Dim sheet As ISheet = ReadSheet(output)
         Assert.Equal({"标题", "1", "007", "尾"}, {Text(sheet, 0, 0), Text(sheet, 1, 0), Text(sheet, 2, 0), Text(sheet, 4, 0)})
