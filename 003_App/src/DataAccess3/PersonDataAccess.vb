@@ -442,13 +442,13 @@ Class PersonDataAccess
     ''' </summary>
     Public Shared Function UpdatePerson(ByVal person As Object, ByVal ID As Long) As Boolean
         Dim s_sql As String
-        s_sql = "update zhongyao_shouzhichu set BianHao=BianHao,MingCheng=@MingCheng WHERE ID=@ID;"
+        s_sql = "update zhongyao_shouzhichu set BianHao=BianHao,XingMing=@XingMing,DiZhi=@DiZhi,DianHua=@DianHua,NianLing=@NianLing,TianJiaRiQi=@TianJiaRiQi,BeiZhu=@BeiZhu WHERE ID=@ID;"
         Dim ob_arr() As SQLite.SQLiteParameter = {New SQLite.SQLiteParameter("@XingMing", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@MingCheng", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@LeiBie_ID", DbType.String), _
-                                                  New SQLite.SQLiteParameter("@LeiXing_ID", DbType.Int32), _
-                                                  New SQLite.SQLiteParameter("@DateTime1", DbType.DateTime), _
-                                                  New SQLite.SQLiteParameter("@Text1", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@DiZhi", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@DianHua", DbType.String), _
+                                                  New SQLite.SQLiteParameter("@NianLing", DbType.Int32), _
+                                                  New SQLite.SQLiteParameter("@TianJiaRiQi", DbType.DateTime), _
+                                                  New SQLite.SQLiteParameter("@BeiZhu", DbType.String), _
                                                  New SQLite.SQLiteParameter("@ID", DbType.Int32)}
         ob_arr(0).Value = DirectCast(person, AddressBook.Contact).XingMing
         ob_arr(1).Value = DirectCast(person, AddressBook.Contact).DiZhi
